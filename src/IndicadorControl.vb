@@ -1,5 +1,5 @@
 Public Class IndicadorControl
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Private _texto As String
     Private _valor As String

@@ -194,12 +194,12 @@ Public Class JRecuperarQuestionarios
         Next
 
         If Not lQuestionarios.Any Then
-            MyMsg.W(, __W_SUBJECT__)
+            MyMsg.W("Não selecionou nenhum questionário a recuperar.", __W_SUBJECT__)
         Else
             _lQuestionariosActuais.AddRange(lQuestionarios)
             sConfig.Save(_lQuestionariosActuais)
             _recuperouQuestionarios = True
-            MyMsg.W(, __W_SUBJECT__)
+            MyMsg.W("Questionários recuperados com sucesso.", __W_SUBJECT__)
 
             '' Refrescar questionários
             PreencheQuestionarios()

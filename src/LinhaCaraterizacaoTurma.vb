@@ -1,7 +1,7 @@
 Imports Caracterizacao.ViewLogic
 
 Public Class LinhaCaraterizacaoTurma
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Public Sub New()
 

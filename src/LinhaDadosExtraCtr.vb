@@ -1,7 +1,7 @@
 Imports Caracterizacao.Config
 Imports Caracterizacao.Helpers
 Imports Gizmox.WebGUI.Forms
-Imports MilaLia.Core
+Imports InovarMais.Core
 Imports ServiceStack.Text
 
 Public Class LinhaDadosExtraCtr

@@ -1,14 +1,14 @@
 Imports Caracterizacao.Config
-Imports MilaLia.Core
-Imports MilaLia.Core.Web.Extensions.UI
+Imports InovarMais.Core
+Imports InovarMais.Core.Web.Extensions.UI
 Imports Caracterizacao.Helpers
-Imports MilaLia.Core.Web.Style
+Imports InovarMais.Core.Web.Style
 Imports Gizmox.WebGUI.Common.Resources
 Imports ServiceStack.Text
 Imports Gizmox.WebGUI.Forms
 
 Public Class ListarLinhasConfiguracao
-    Inherits MilaLia.Core.Web.UserControlBase
+    Inherits InovarMais.Core.Web.UserControlBase
 
     Private Populated As Boolean = False
 
@@ -615,7 +615,7 @@ Public Class ListarLinhasConfiguracao
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As Gizmox.WebGUI.Forms.LinkLabelLinkClickedEventArgs) Handles linkManual.LinkClicked
 
-        SendFile(Me.GetPhysicalWebPath() & "Manuais\caracterizacao.pdf", "Caracterização.pdf", MilaLia.Core.Shared.DownloadContentType.PDF)
+        SendFile(Me.GetPhysicalWebPath() & "Manuais\caracterizacao.pdf", "Caracterização.pdf", InovarMais.Core.Shared.DownloadContentType.PDF)
 
     End Sub
 

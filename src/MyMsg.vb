@@ -57,7 +57,7 @@ Class MyMsg
     End Sub
 
     Friend Shared Sub W(body As MyWarnings)
-        W(MilaLia.Core.Extensions.Enums.GetDescription(body), "AVISO", Nothing, W_WIDTH, W_HEIGHT)
+        W(InovarMais.Core.Extensions.Enums.GetDescription(body), "AVISO", Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     ''' <summary>
@@ -65,7 +65,7 @@ Class MyMsg
     ''' supplies. Extra args are ignored.
     ''' </summary>
     Friend Shared Sub W(body As MyWarnings, ParamArray args As String())
-        W(String.Format(MilaLia.Core.Extensions.Enums.GetDescription(body), args), "AVISO", Nothing, W_WIDTH, W_HEIGHT)
+        W(String.Format(InovarMais.Core.Extensions.Enums.GetDescription(body), args), "AVISO", Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     ''' <summary>
@@ -139,7 +139,7 @@ Class MyMsg
     End Sub
 
     Friend Shared Sub YN(body As MyWarnings, yes As System.Action)
-        YN(MilaLia.Core.Extensions.Enums.GetDescription(body), "AVISO", False, yes, Nothing, W_WIDTH, W_HEIGHT)
+        YN(InovarMais.Core.Extensions.Enums.GetDescription(body), "AVISO", False, yes, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     Friend Shared Sub YN(body As String, subject As String, showCloseButton As Boolean, yes As System.Action, no As System.Action)
