@@ -58,12 +58,16 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
+        Private _dock As DockStyle
+
+        ''' <summary>In a flow panel the flow places the control, so Dock is kept but not applied.</summary>
         Public Shadows Property Dock As DockStyle
             Get
-                Return CType(MyBase.Dock, DockStyle)
+                Return _dock
             End Get
             Set(value As DockStyle)
-                MyBase.Dock = CType(value, WF.DockStyle)
+                _dock = value
+                If Not TypeOf Parent Is WF.FlowLayoutPanel Then MyBase.Dock = CType(value, WF.DockStyle)
             End Set
         End Property
 
@@ -126,6 +130,22 @@ Namespace Gizmox.WebGUI.Forms
                 Return WebContext.Current
             End Get
         End Property
+
+        Private _ordering As Boolean
+
+        ''' <summary>As on the web page, controls placed by position paint under the docked ones.</summary>
+        Protected Overrides Sub OnLayout(e As WF.LayoutEventArgs)
+            Dim kids = MyBase.Controls.Cast(Of WF.Control)().ToList()
+            Dim lastDocked = kids.FindLastIndex(Function(k) k.Dock <> WF.DockStyle.None)
+            If Not _ordering AndAlso kids.Take(lastDocked).Any(Function(k) k.Dock = WF.DockStyle.None) Then
+                _ordering = True
+                For Each k In kids.Where(Function(c) c.Dock = WF.DockStyle.None)
+                    MyBase.Controls.SetChildIndex(k, MyBase.Controls.Count - 1)
+                Next
+                _ordering = False
+            End If
+            MyBase.OnLayout(e)
+        End Sub
 
         Public Sub DisposeChildren()
             For Each c In _controls.ToList()

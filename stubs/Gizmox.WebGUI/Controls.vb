@@ -12,10 +12,6 @@ Namespace Gizmox.WebGUI.Forms
                 Inner.FlatStyle = CType(value, WF.FlatStyle)
             End Set
         End Property
-
-        Public Sub PerformClick()
-            Inner.PerformClick()
-        End Sub
     End Class
 
     Public Class Label
@@ -297,6 +293,13 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class PictureBox
         Inherits WrappedControl(Of WF.PictureBox)
+        Implements ComponentModel.ISupportInitialize
+
+        Public Sub BeginInit() Implements ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ComponentModel.ISupportInitialize.EndInit
+        End Sub
 
         Private _image As Common.Resources.ResourceHandle
 
@@ -323,11 +326,34 @@ Namespace Gizmox.WebGUI.Forms
         Public Property FlatStyle As FlatStyle
     End Class
 
+    ''' <summary>
+    ''' A flow panel. As on the web page it has no background of its own: where it has no child,
+    ''' what lies under it shows.
+    ''' </summary>
     Public Class FlowLayoutPanel
-        Inherits HostingControl(Of WF.FlowLayoutPanel)
+        Inherits HostingControl(Of SeeThroughFlowPanel)
 
         Public Sub New()
-            Inner.AutoScroll = True
+            AddHandler Inner.ControlAdded, Sub(s, e) e.Control.Dock = WF.DockStyle.None
+            AddHandler Inner.Layout, AddressOf FillAcross
+        End Sub
+
+        Public Overrides Property AutoScroll As Boolean
+            Get
+                Return Inner.AutoScroll
+            End Get
+            Set(value As Boolean)
+                Inner.AutoScroll = value
+            End Set
+        End Property
+
+        ''' <summary>A child docked Fill stretches across a top-down flow.</summary>
+        Private Sub FillAcross(sender As Object, e As WF.LayoutEventArgs)
+            If Inner.FlowDirection = WF.FlowDirection.TopDown Then
+                For Each c In Inner.Controls.OfType(Of Control)().Where(Function(k) k.Dock = DockStyle.Fill)
+                    c.Width = Inner.ClientSize.Width - c.Margin.Left - c.Margin.Right
+                Next
+            End If
         End Sub
 
         Public Property FlowDirection As FlowDirection
@@ -338,6 +364,36 @@ Namespace Gizmox.WebGUI.Forms
                 Inner.FlowDirection = CType(value, WF.FlowDirection)
             End Set
         End Property
+    End Class
+
+    ''' <summary>A flow panel whose background shows the controls that lie under it.</summary>
+    Public Class SeeThroughFlowPanel
+        Inherits WF.FlowLayoutPanel
+
+        Protected Overrides Sub OnPaintBackground(e As WF.PaintEventArgs)
+            MyBase.OnPaintBackground(e)
+            Dim wrapper = Parent
+            If wrapper Is Nothing OrElse wrapper.Parent Is Nothing Then Return
+            Dim container = wrapper.Parent
+            For i = container.Controls.Count - 1 To container.Controls.GetChildIndex(wrapper) + 1 Step -1
+                Dim under = container.Controls(i)
+                If under.Visible AndAlso under.Bounds.IntersectsWith(wrapper.Bounds) Then
+                    Draw(under, e.Graphics, New Point(under.Left - wrapper.Left - Left, under.Top - wrapper.Top - Top))
+                End If
+            Next
+        End Sub
+
+        Private Shared Sub Draw(c As WF.Control, g As Graphics, at As Point)
+            If c.Width <= 0 OrElse c.Height <= 0 Then Return
+            Using bmp As New Bitmap(c.Width, c.Height)
+                c.DrawToBitmap(bmp, New Rectangle(Point.Empty, c.Size))
+                g.DrawImage(bmp, at)
+            End Using
+            For i = c.Controls.Count - 1 To 0 Step -1
+                Dim k = c.Controls(i)
+                If k.Visible Then Draw(k, g, New Point(at.X + k.Left, at.Y + k.Top))
+            Next
+        End Sub
     End Class
 
     Public Class UserControl

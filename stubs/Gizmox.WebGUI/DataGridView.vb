@@ -371,6 +371,15 @@ Namespace Gizmox.WebGUI.Forms
 
     Public Class DataGridView
         Inherits WrappedControl(Of WF.DataGridView)
+        Implements ComponentModel.ISupportInitialize
+
+        Public Sub BeginInit() Implements ComponentModel.ISupportInitialize.BeginInit
+            CType(Inner, ComponentModel.ISupportInitialize).BeginInit()
+        End Sub
+
+        Public Sub EndInit() Implements ComponentModel.ISupportInitialize.EndInit
+            CType(Inner, ComponentModel.ISupportInitialize).EndInit()
+        End Sub
 
         Public Event CellClick(sender As Object, e As DataGridViewCellEventArgs)
         Public Event CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)

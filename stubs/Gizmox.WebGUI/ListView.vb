@@ -262,8 +262,10 @@ Namespace Gizmox.WebGUI.Forms
                         Dim fore = If(Not item.UseItemStyleForSubItems AndAlso subItem.ForeColor <> Color.Empty, subItem.ForeColor, item.ForeColor)
                         Dim cell As New WF.Label With {.Text = subItem.Text, .ForeColor = fore, .AutoEllipsis = True,
                             .Location = New Point(x, 0), .Size = New Size(w, ROW_HEIGHT), .TextAlign = ContentAlignment.MiddleLeft}
-                        If Columns(i).Type = ListViewColumnType.Icon Then cell.Image = New Common.Resources.IconResourceHandle(subItem.Text).ToImage()
-                        If cell.Image IsNot Nothing Then cell.Text = ""
+                        If Columns(i).Type = ListViewColumnType.Icon Then
+                            cell.Image = New Common.Resources.IconResourceHandle(subItem.Text).ToImage()
+                            cell.Text = ""
+                        End If
                         HookRow(cell, item)
                         row.Controls.Add(cell)
                     End If
