@@ -685,13 +685,13 @@ Public Class ListarLinhasConfiguracao
 
     Private Sub Actualiza(ByVal q As Questionario)
 
-        Questionario = q
         Questionarios.Add(q)
         sConfig.Save(Questionarios)
 
         ' FillCbxQuestionarios selects the first questionnaire. The new one is then selected with
         ' the handler muted, and the grid is filled once here.
         FillCbxQuestionarios()
+        Questionario = q
         Populated = False
         cbxQuestionarios.SelectedValue = Questionario.ID
         Populated = True
@@ -701,10 +701,10 @@ Public Class ListarLinhasConfiguracao
 
     Private Sub Addd(ByVal q As Questionario)
 
-        Questionario = q
         sConfig.Save(Questionarios)
 
         FillCbxQuestionarios()
+        Questionario = q
         Populated = False
         cbxQuestionarios.SelectedValue = Questionario.ID
         Populated = True

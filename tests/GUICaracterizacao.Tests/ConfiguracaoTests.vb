@@ -1,0 +1,162 @@
+Imports Caracterizacao.Config
+Imports Caracterizacao.Helpers
+Imports G = Gizmox.WebGUI.Forms
+
+''' <summary>Jobs 1 to 11: the configuration of the questionnaires.</summary>
+Public Class ConfiguracaoTests
+    Inherits Ui
+
+    Private Function Ecra() As ListarLinhasConfiguracao
+        Dim s As New ListarLinhasConfiguracao()
+        s.PopulateForm(App())
+        Return Mostrar(s)
+    End Function
+
+    Private Shared Function Linha(s As ListarLinhasConfiguracao, legenda As String) As G.ListViewItem
+        Return s.lvConfig.Items.First(Function(i) i.SubItems(1).Text = legenda)
+    End Function
+
+    Private Shared Function Editor(item As G.ListViewItem) As ConfigCaraterizacao
+        Return CType(CType(item, G.ListViewPanelItem).Panel, ConfigCaraterizacao)
+    End Function
+
+    Private Shared Function Guardada(propriedade As String) As Pergunta
+        Return Questionarios()(0).Perguntas.FirstOrDefault(Function(p) p.Propriadade = propriedade)
+    End Function
+
+    <Fact>
+    Public Sub Job01_ShowsTheYearsQuestionnairesAndTheChosenOnesQuestions()
+        Dim lista = Questionarios()
+        lista.Add(New Questionario With {.ID = "2", .Nome = "Outro", .Perguntas = New List(Of Pergunta) From {
+            New Pergunta With {.Categoria = "S", .Legenda = "Única", .Propriadade = "Única", .PodeSerPreenchidoPeloUtilizador = True}}})
+        Call New ConfigService(ANO).Save(lista)
+        Dim s = Ecra()
+        Assert.Equal(DefaultConfig.DefaultConfigIncial().Count, s.lvConfig.Items.Count)
+        s.cbxQuestionarios.SelectedValue = "2"
+        Assert.Equal({"Única"}, s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
+    End Sub
+
+    <Fact>
+    Public Sub Job02_AddsAQuestionThroughItsEditor()
+        Dim s = Ecra()
+        Clicar(s.Button1)
+        Dim ed = Editor(s.lvConfig.Items(0))
+        Assert.True(ed.Visible)
+        ed.cbxCategoria.Text = "Hábitos"
+        ed.txtLegenda.Text = "Irmãos"
+        ed.txtPropriadade.Text = "Irmãos"
+        ed.rbtNumerico.Checked = True
+        Clicar(ed.btnGravar)
+        Dim p = Guardada("Irmãos")
+        Assert.Equal(TiposResposta.Numerico, p.TipoResposta)
+        Assert.Equal(Guardada("Pequeno-almoço").OrdemDaCategoria, p.OrdemDaCategoria)
+        Assert.Contains("Irmãos", s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
+    End Sub
+
+    <Fact>
+    Public Sub Job03_EditsAQuestionOpenedByDoubleClick()
+        Dim s = Ecra()
+        s.lvConfig.SelectedItem = Linha(s, "Transporte para a escola")
+        Raise(s.lvConfig, "OnDoubleClick")
+        Dim ed = Editor(s.lvConfig.SelectedItem)
+        Assert.True(ed.Visible)
+        ed.txtLegenda.Text = "Como vens para a escola"
+        Clicar(ed.btnGravar)
+        Assert.Equal("Como vens para a escola", Guardada("Transporte para a escola").Legenda)
+        Assert.NotNull(Linha(s, "Como vens para a escola"))
+    End Sub
+
+    <Fact>
+    Public Sub Job04_TickingTotalStoresItAtOnce()
+        Dim s = Ecra()
+        Dim total = CType(CType(Linha(s, "Disciplina favorita").SubItems(3), G.ListViewItem.ListViewSubControlItem).Control, G.CheckBox)
+        total.Checked = True
+        Assert.True(Guardada("Disciplina favorita").ComTotais)
+    End Sub
+
+    <Fact>
+    Public Sub Job05_DeletesAQuestionAfterYes()
+        Dim s = Ecra()
+        Clicar(CType(Linha(s, "Transporte para a escola").SubItems(8), G.ListViewItem.ListViewSubControlItem).Control)
+        Assert.NotNull(Guardada("Transporte para a escola"))
+        Responder(True)
+        Assert.Null(Guardada("Transporte para a escola"))
+        Assert.DoesNotContain("Transporte para a escola", s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
+    End Sub
+
+    <Fact>
+    Public Sub Job06_ReordersByMenuAndByDrag()
+        Dim s = Ecra()
+        s.lvConfig.SelectedItem = Linha(s, "Disciplina favorita")
+        s.miSubirLegenda.PerformClick()
+        Assert.Equal(7, Guardada("Disciplina favorita").Ordem)
+        Assert.Equal(8, Guardada("Horas de estudo por semana").Ordem)
+
+        s.lvConfig.DropItemOn(Linha(s, "Transporte para a escola"), Linha(s, "Pequeno-almoço"))
+        Assert.Equal(4, Guardada("Transporte para a escola").Ordem)
+        Assert.Equal(5, Guardada("Pequeno-almoço").Ordem)
+    End Sub
+
+    <Fact>
+    Public Sub Job07_CreatesACopyUnderAProposedName()
+        Dim s = Ecra()
+        Clicar(s.btnAdicionarQuestionario)
+        Dim j = Janela(Of JCriarQuestionario)()
+        Assert.Equal("Novo questionário", j.txtNome.Text)
+        j.cbxQuestionarios.SelectedItem = "Fazer copia de Questionário base"
+        Clicar(Achar(Of WF.Control)(j, "btnGravar"))
+        Dim novo = Questionarios().Single(Function(q) q.Nome = "Novo questionário")
+        Assert.Equal(DefaultConfig.DefaultConfigIncial().Count, novo.Perguntas.Count)
+        Assert.Equal(novo.ID, s.cbxQuestionarios.SelectedValue)
+    End Sub
+
+    <Fact>
+    Public Sub Job08_RenamesTheQuestionnaire()
+        Dim s = Ecra()
+        Clicar(s.btnEditarQuestionario)
+        Dim j = Janela(Of JMudarNomeQuestionario)()
+        j.txtNome.Text = "Perfil 7º ano"
+        Clicar(Achar(Of WF.Control)(j, "btnGravar"))
+        Assert.Equal("Perfil 7º ano", Questionarios()(0).Nome)
+    End Sub
+
+    <Fact>
+    Public Sub Job09_RemovesTheQuestionnaireAfterYes()
+        Dim lista = Questionarios()
+        lista.Add(New Questionario With {.ID = "2", .Nome = "Outro", .Perguntas = lista(0).Perguntas})
+        Call New ConfigService(ANO).Save(lista)
+        Dim s = Ecra()
+        s.cbxQuestionarios.SelectedValue = "2"
+        Clicar(s.btnRemoverQuestionario)
+        Responder(True)
+        Assert.Equal({"1"}, Questionarios().Select(Function(q) q.ID))
+    End Sub
+
+    <Fact>
+    Public Sub Job10_RecoversTickedQuestionnairesOfAnotherYear()
+        Dim antigos = New ConfigService(ANO - 1).GetConfig()
+        antigos.Add(New Questionario With {.ID = "9", .Nome = "Antigo", .Perguntas = antigos(0).Perguntas})
+        Call New ConfigService(ANO - 1).Save(antigos)
+        Dim s = Ecra()
+        Clicar(s.btnRecuperarQuestionarios)
+        Dim j = Janela(Of JRecuperarQuestionarios)()
+        Dim grelha = Achar(Of G.DataGridView)(j, "dgQuestionarios")
+        Dim linhas = grelha.Rows.ToList()
+        Assert.Equal({"Antigo", "Questionário base(1)"}, linhas.Select(Function(r) CStr(r.Cells(1).Value)))
+        Assert.True(j.lblAviso.Visible)
+        linhas.ForEach(Sub(r) r.Cells(2).Value = True)
+        Clicar(Achar(Of WF.Control)(j, "btnGravar"))
+        Assert.Equal("Questionários recuperados com sucesso.", Aviso())
+        Assert.Equal({"Questionário base", "Antigo", "Questionário base(1)"}, Questionarios().Select(Function(q) q.Nome))
+        Clicar(Achar(Of WF.Control)(j, "BtFechar"))
+        Assert.Equal(3, s.cbxQuestionarios.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Job11_SendsTheManual()
+        Dim s = Ecra()
+        Ligar(s.linkManual)
+        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Manuais", "caracterizacao.pdf")),
+                     IO.File.ReadAllBytes(Descarga("Caracterização.pdf")))
+    End Sub
+End Class

@@ -1,0 +1,127 @@
+Imports System.Reflection
+Imports Caracterizacao
+Imports MySqlConnector
+
+''' <summary>What each test stands on: an empty database, the host's data, and a person's clicks.</summary>
+<Collection("Ui")>
+Partial Public MustInherit Class Ui
+    Implements IDisposable
+
+    Protected Const ANO As Integer = 2026
+
+    Protected Sub New()
+        Using cn As New MySqlConnection(InovarMais.Core.SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Caracterizacao))
+            cn.Open()
+            For Each t In {"questionarios", "respostas", "submissoes"}
+                Using cmd As New MySqlCommand("DELETE FROM " & t, cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        If IO.Directory.Exists(Downloads) Then IO.Directory.Delete(Downloads, True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In WF.Application.OpenForms.Cast(Of WF.Form)().ToList()
+            f.Close()
+        Next
+    End Sub
+
+    Protected Shared ReadOnly Property Downloads As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "downloads")
+
+    Protected Shared Function App() As AppHelper
+        Return New AppHelper With {.AnoLetivo = ANO, .AnoLetivoTexto = "2026/2027", .NomeEsolaImpressao = "Escola do Teste",
+            .Morada = "Rua do Teste", .Telefone = "210000000", .Email = "escola@teste.example"}
+    End Function
+
+    Protected Shared Function Turma() As TurmaHelper
+        Return New TurmaHelper With {.IDTurma = 1, .Turma = "A", .Ano = "7", .EscolaDaTurma = "Escola do Teste",
+            .QuestionarioCaracterizacao = Config.ConfigService.ID_QUESTIONARIO_BASE}
+    End Function
+
+    Protected Shared Function Alunos() As Dictionary(Of Integer, String)
+        Return New Dictionary(Of Integer, String) From {{1001, "Ana"}, {1002, "Bruno"}}
+    End Function
+
+    ''' <summary>Shows the screen in a window, as the example does.</summary>
+    Protected Shared Function Mostrar(Of T As WF.Control)(screen As T) As T
+        Dim f As New WF.Form With {.ClientSize = New Drawing.Size(1000, 700)}
+        f.Controls.Add(screen)
+        f.Show()
+        WF.Application.DoEvents()
+        Return screen
+    End Function
+
+    ''' <summary>A control by its name, under root.</summary>
+    Protected Shared Function Achar(Of T As WF.Control)(root As WF.Control, name As String) As T
+        If root.Name = name AndAlso TypeOf root Is T Then Return CType(root, T)
+        For Each c As WF.Control In root.Controls
+            Dim r = Achar(Of T)(c, name)
+            If r IsNot Nothing Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A person's click on the control (the button a Gizmox control shows, else the control).</summary>
+    Protected Shared Sub Clicar(c As WF.Control)
+        Dim b = c.Controls.OfType(Of WF.Button)().FirstOrDefault()
+        If b IsNot Nothing Then
+            b.PerformClick()
+        Else
+            Raise(c, "OnClick")
+        End If
+        WF.Application.DoEvents()
+    End Sub
+
+    Protected Shared Sub Raise(c As WF.Control, method As String)
+        GetType(WF.Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The newest open window of that type.</summary>
+    Protected Shared Function Janela(Of T As WF.Form)() As T
+        Return WF.Application.OpenForms.OfType(Of T)().LastOrDefault()
+    End Function
+
+    ''' <summary>Answers the open yes/no question.</summary>
+    Protected Shared Sub Responder(sim As Boolean)
+        Dim q = Janela(Of MyYesOrNoMessageBox)()
+        Assert.NotNull(q)
+        Clicar(Achar(Of WF.Control)(q, If(sim, "btnSim", "btnNao")))
+    End Sub
+
+    ''' <summary>The text of the open warning, which is then closed.</summary>
+    Protected Shared Function Aviso() As String
+        Dim w = Janela(Of MyOwnMessageBox)()
+        If w Is Nothing Then Return Nothing
+        Dim text = Achar(Of WF.Control)(w, "lblMensagem").Text
+        w.Close()
+        Return text
+    End Function
+
+    Protected Shared Function Descarga(nome As String) As String
+        Dim path = IO.Path.Combine(Downloads, nome)
+        Assert.True(IO.File.Exists(path), nome & " was not sent")
+        Return path
+    End Function
+
+    ''' <summary>The text of a PDF, by poppler's pdftotext.</summary>
+    Protected Shared Function TextoPdf(path As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", $"-layout ""{path}"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return text
+    End Function
+
+    Protected Shared Function Questionarios() As List(Of Config.Questionario)
+        Return New Config.ConfigService(ANO).GetConfig()
+    End Function
+End Class
+
+Partial Public MustInherit Class Ui
+    ''' <summary>A person's click on the link the Gizmox link label shows.</summary>
+    Protected Shared Sub Ligar(link As WF.Control)
+        Dim inner = link.Controls.OfType(Of WF.LinkLabel)().First()
+        GetType(WF.LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(inner, {New WF.LinkLabelLinkClickedEventArgs(inner.Links(0))})
+    End Sub
+End Class
