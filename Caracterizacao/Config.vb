@@ -93,8 +93,7 @@ Namespace Config
         ''' <summary>The framing question: its text opens the questionnaire; the screens leave its section out.</summary>
         Public Shared Function GetPerguntaEnquadramento() As Pergunta
             Return New Pergunta With {.Categoria = "Enquadramento", .OrdemDaCategoria = 0, .Legenda = "Enquadramento",
-                .Propriadade = "Enquadramento", .Ordem = 0, .TipoResposta = TiposResposta.Valores, .Ativo = True,
-                .PodeSerPreenchidoPeloUtilizador = True, .IsEnquadramento = True,
+                .Propriadade = "Enquadramento", .Ordem = 0, .TipoResposta = TiposResposta.Valores, .Ativo = True, .IsEnquadramento = True,
                 .TextoEnquadramento = "Este questionário ajuda o diretor de turma a conhecer os alunos da turma."}
         End Function
 

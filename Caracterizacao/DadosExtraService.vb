@@ -23,7 +23,7 @@ Namespace ObjectPersister
             Dim q = New ConfigService(anoLetivo).GetConfig().FirstOrDefault(Function(x) x.ID = questionario)
             If q Is Nothing Then Return New List(Of LinhaDadosExtra)
             Dim respostas = GetRespostas(processo, anoLetivo)
-            Return q.Perguntas.Where(Function(p) p.PodeSerPreenchidoPeloUtilizador AndAlso Not p.IsEnquadramento).
+            Return q.Perguntas.Where(Function(p) p.PodeSerPreenchidoPeloUtilizador).
                 OrderBy(Function(p) p.OrdemDaCategoria).ThenBy(Function(p) p.Ordem).
                 Select(Function(p) New LinhaDadosExtra With {
                     .Propriadade = p.Propriadade, .Legenda = p.Legenda, .Categoria = p.Categoria, .OrdemCategoria = p.OrdemDaCategoria,

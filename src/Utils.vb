@@ -42,10 +42,9 @@ Public Class Utils
     ''' </summary>
     ''' <returns></returns>
     Public Shared Function GetWhiteBMP() As System.Drawing.Image
-        Dim bi As System.Drawing.Image = New System.Drawing.Bitmap(20, 20, System.Drawing.Imaging.PixelFormat.Format16bppRgb555)
+        Dim bi As System.Drawing.Image = New System.Drawing.Bitmap(20, 20, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
         Using g = System.Drawing.Graphics.FromImage(bi)
             g.FillRectangle(System.Drawing.Brushes.White, 0, 0, 20, 20)
-            bi = New System.Drawing.Bitmap(20, 20, g)
         End Using
         Return bi
     End Function

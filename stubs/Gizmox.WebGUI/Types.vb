@@ -278,9 +278,22 @@ Namespace Gizmox.WebGUI.Forms
 
         Public ReadOnly Property HttpContext As System.Web.HttpContext
             Get
-                Return New System.Web.HttpContext(New System.Web.HttpRequest("", "http://localhost/", ""), New System.Web.HttpResponse(IO.TextWriter.Null))
+                Return New System.Web.HttpContext(New LocalWorkerRequest())
             End Get
         End Property
+
+        ''' <summary>A request for the site's root on this machine.</summary>
+        Private Class LocalWorkerRequest
+            Inherits System.Web.Hosting.SimpleWorkerRequest
+
+            Public Sub New()
+                MyBase.New("/", AppDomain.CurrentDomain.BaseDirectory, "", "", IO.TextWriter.Null)
+            End Sub
+
+            Public Overrides Function GetServerName() As String
+                Return "localhost"
+            End Function
+        End Class
     End Class
 
     Public Class WebServer

@@ -23,8 +23,19 @@ Namespace InovarMais.Core
     Public NotInheritable Class SQL
         ''' <summary>The connection string of that name in the application's config.</summary>
         Public Shared Function GetConnectionString(item As [Shared].BdItem) As String
-            Return Configuration.ConfigurationManager.ConnectionStrings(item.ToString()).ConnectionString
+            Return Settings.ConnectionStrings(item.ToString())
         End Function
+    End Class
+
+    ''' <summary>
+    ''' The application's settings, read once: System.Web, once a request exists, may swap the
+    ''' configuration for the web site's.
+    ''' </summary>
+    Friend NotInheritable Class Settings
+        Friend Shared ReadOnly ConnectionStrings As Dictionary(Of String, String) =
+            Configuration.ConfigurationManager.ConnectionStrings.Cast(Of Configuration.ConnectionStringSettings)().
+                ToDictionary(Function(c) c.Name, Function(c) c.ConnectionString)
+        Friend Shared ReadOnly DownloadFolder As String = Configuration.ConfigurationManager.AppSettings("DownloadFolder")
     End Class
 
     Public Module StringExtensions
@@ -109,7 +120,7 @@ Namespace InovarMais.Core.Web
     Friend Module Downloads
         ''' <summary>The web download becomes a file saved under its name in the configured download folder.</summary>
         Friend Sub Save(content As Byte(), fileName As String)
-            Dim folder = Configuration.ConfigurationManager.AppSettings("DownloadFolder")
+            Dim folder = Settings.DownloadFolder
             If String.IsNullOrEmpty(folder) Then folder = "downloads"
             folder = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, folder)
             IO.Directory.CreateDirectory(folder)

@@ -64,11 +64,11 @@ Partial Public MustInherit Class Ui
 
     ''' <summary>A person's click on the control (the button a Gizmox control shows, else the control).</summary>
     Protected Shared Sub Clicar(c As WF.Control)
-        Dim b = c.Controls.OfType(Of WF.Button)().FirstOrDefault()
-        If b IsNot Nothing Then
-            b.PerformClick()
+        Dim b = c.Controls.OfType(Of WF.ButtonBase)().FirstOrDefault()
+        If TypeOf b Is WF.Button Then
+            CType(b, WF.Button).PerformClick()
         Else
-            Raise(c, "OnClick")
+            Raise(If(b, c), "OnClick")
         End If
         WF.Application.DoEvents()
     End Sub
@@ -123,5 +123,26 @@ Partial Public MustInherit Class Ui
         Dim inner = link.Controls.OfType(Of WF.LinkLabel)().First()
         GetType(WF.LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).
             Invoke(inner, {New WF.LinkLabelLinkClickedEventArgs(inner.Links(0))})
+    End Sub
+End Class
+
+Partial Public MustInherit Class Ui
+    ''' <summary>The question rows an answer screen shows, by caption.</summary>
+    Protected Shared Function Linhas(s As ListarAdicionarDadosExtra) As Dictionary(Of String, LinhaDadosExtraCtr)
+        Return Linhas(s.pnlWrap)
+    End Function
+
+    Protected Shared Function Linhas(painel As Gizmox.WebGUI.Forms.Control) As Dictionary(Of String, LinhaDadosExtraCtr)
+        Return painel.Controls.OfType(Of PainelColapsavel)().
+            SelectMany(Function(p) p.GetDecoratedControl().Controls.OfType(Of LinhaDadosExtraCtr)()).
+            ToDictionary(Function(l) l.lblLegenda.Text, Function(l) l)
+    End Function
+
+    ''' <summary>A person's click on a grid cell.</summary>
+    Protected Shared Sub ClicarCelula(grid As WF.Control, row As Integer, col As Integer)
+        Dim inner = grid.Controls.OfType(Of WF.DataGridView)().First()
+        inner.CurrentCell = inner.Rows(row).Cells(col)
+        GetType(WF.DataGridView).GetMethod("OnCellClick", BindingFlags.Instance Or BindingFlags.NonPublic).
+            Invoke(inner, {New WF.DataGridViewCellEventArgs(col, row)})
     End Sub
 End Class
