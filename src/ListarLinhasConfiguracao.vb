@@ -296,6 +296,14 @@ Public Class ListarLinhasConfiguracao
         With item
             Dim pers As Pergunta = TryCast(.Tag, Pergunta)
 
+            ' For a question not yet in Questionario.Perguntas, such as one just added, a new
+            ' section gets the highest OrdemDaCategoria + 1. A new property gets the highest Ordem
+            ' + 1 across the whole questionnaire. An existing section or property keeps its stored
+            ' value. This runs before the row is refreshed: refreshing its check boxes saves every
+            ' row, a new question too.
+            pers.OrdemDaCategoria = DaOrdemDaCategoria(pers.Categoria)
+            pers.Ordem = DaOrdemDoItem(pers.Categoria, pers.Propriadade)
+
             If .SubItems(9).Text = MyResources.GetIcon(MyResourcesIcons.arrowdown).ToString Then
 
                 .SubItems(9).Text = MyResources.GetIcon(MyResourcesIcons.arrowside).ToString
@@ -330,13 +338,6 @@ Public Class ListarLinhasConfiguracao
                 .SubItems(9).Text = MyResources.GetIcon(MyResourcesIcons.arrowdown).ToString
 
             End If
-
-            ' For a question not yet in Questionario.Perguntas, such as one just added, a new
-            ' section gets the highest OrdemDaCategoria + 1. A new property gets the highest Ordem
-            ' + 1 across the whole questionnaire. An existing section or property keeps its stored
-            ' value.
-            pers.OrdemDaCategoria = DaOrdemDaCategoria(pers.Categoria)
-            pers.Ordem = DaOrdemDoItem(pers.Categoria, pers.Propriadade)
 
             Dim Pn = TryCast(item, Gizmox.WebGUI.Forms.ListViewPanelItem)
 
