@@ -145,7 +145,28 @@ Namespace Gizmox.WebGUI.Forms
                 _ordering = False
             End If
             MyBase.OnLayout(e)
+            If _autoSize AndAlso PreferredWidth() > Width Then Width = PreferredWidth()
         End Sub
+
+        Private _autoSize As Boolean
+
+        ''' <summary>As on the web, an auto-sized control grows to fit its content; it never shrinks.</summary>
+        Public Overrides Property AutoSize As Boolean
+            Get
+                Return _autoSize
+            End Get
+            Set(value As Boolean)
+                _autoSize = value
+                PerformLayout()
+            End Set
+        End Property
+
+        ''' <summary>The width the content needs: the children docked side by side.</summary>
+        Protected Friend Overridable Function PreferredWidth() As Integer
+            Dim side = Controls.Where(Function(c) c.Dock = DockStyle.Left OrElse c.Dock = DockStyle.Right OrElse c.Dock = DockStyle.Fill).ToList()
+            If side.Count = 0 Then Return Width
+            Return side.Sum(Function(c) If(c.AutoSize OrElse c.Dock = DockStyle.Fill, c.PreferredWidth(), c.Width)) + Padding.Left + Padding.Right
+        End Function
 
         Public Sub DisposeChildren()
             For Each c In _controls.ToList()
@@ -225,8 +246,19 @@ Namespace Gizmox.WebGUI.Forms
             AddHandler Inner.Click, Sub(s, e) OnClick(e)
             AddHandler Inner.DoubleClick, Sub(s, e) OnDoubleClick(e)
             AddHandler Inner.KeyPress, Sub(s, e) OnKeyPress(e)
-            AddHandler Inner.TextChanged, Sub(s, e) OnTextChanged(e)
+            AddHandler Inner.TextChanged,
+                Sub(s, e)
+                    OnTextChanged(e)
+                    If AutoSize Then
+                        PerformLayout()
+                        If Parent IsNot Nothing Then Parent.PerformLayout()
+                    End If
+                End Sub
         End Sub
+
+        Protected Friend Overrides Function PreferredWidth() As Integer
+            Return Inner.PreferredSize.Width + Padding.Left + Padding.Right
+        End Function
 
         Protected Friend Overrides ReadOnly Property Surface As WF.Control
             Get

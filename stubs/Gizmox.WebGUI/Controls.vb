@@ -26,15 +26,6 @@ Namespace Gizmox.WebGUI.Forms
             End Set
         End Property
 
-        Public Overrides Property AutoSize As Boolean
-            Get
-                Return Inner.AutoSize
-            End Get
-            Set(value As Boolean)
-                Inner.AutoSize = value
-                If value Then Size = Inner.PreferredSize
-            End Set
-        End Property
     End Class
 
     Public Class LinkLabel
