@@ -12,10 +12,6 @@ Public Class ConfiguracaoRegrasTests
         Return Mostrar(s)
     End Function
 
-    Private Shared Function Linha(s As ListarLinhasConfiguracao, legenda As String) As G.ListViewItem
-        Return s.lvConfig.Items.First(Function(i) i.SubItems(1).Text = legenda)
-    End Function
-
     Private Shared Function Abrir(s As ListarLinhasConfiguracao, legenda As String) As ConfigCaraterizacao
         s.lvConfig.SelectedItem = Linha(s, legenda)
         Raise(s.lvConfig, "OnDoubleClick")
@@ -24,10 +20,6 @@ Public Class ConfiguracaoRegrasTests
 
     Private Shared Function Apagar(item As G.ListViewItem) As G.Control
         Return CType(item.SubItems(8), G.ListViewItem.ListViewSubControlItem).Control
-    End Function
-
-    Private Shared Function Guardada(propriedade As String) As Pergunta
-        Return Questionarios()(0).Perguntas.First(Function(p) p.Propriadade = propriedade)
     End Function
 
     <Fact>

@@ -12,16 +12,8 @@ Public Class ConfiguracaoTests
         Return Mostrar(s)
     End Function
 
-    Private Shared Function Linha(s As ListarLinhasConfiguracao, legenda As String) As G.ListViewItem
-        Return s.lvConfig.Items.First(Function(i) i.SubItems(1).Text = legenda)
-    End Function
-
     Private Shared Function Editor(item As G.ListViewItem) As ConfigCaraterizacao
         Return CType(CType(item, G.ListViewPanelItem).Panel, ConfigCaraterizacao)
-    End Function
-
-    Private Shared Function Guardada(propriedade As String) As Pergunta
-        Return Questionarios()(0).Perguntas.FirstOrDefault(Function(p) p.Propriadade = propriedade)
     End Function
 
     <Fact>

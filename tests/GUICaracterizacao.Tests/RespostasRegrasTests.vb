@@ -78,9 +78,7 @@ Public Class RespostasRegrasTests
             ({"Horas de estudo por semana", "4", "Tempos livres", "", "Disciplina favorita", "Artes", "Horas de descanso", ""}),
             ({"Horas de estudo por semana", "11", "Tempos livres", "[""Leitura""]", "Disciplina favorita", "", "Horas de descanso", "9"})}
         For i = 0 To respostas.Length - 1
-            Dim r = respostas(i)
-            DadosExtraService.SaveExtras(2001 + i, ANO, Enumerable.Range(0, r.Length \ 2).
-                Select(Function(k) New LinhaDadosExtra With {.Propriadade = r(2 * k), .Resposta = r(2 * k + 1)}).ToList())
+            GuardarRespostas(2001 + i, respostas(i))
         Next
         Dim lista = Questionarios()
         lista(0).Perguntas.First(Function(p) p.Propriadade = "Transporte para a escola").ParaAgregacao = False

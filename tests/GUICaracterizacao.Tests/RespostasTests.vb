@@ -12,17 +12,13 @@ Public Class RespostasTests
         Return Mostrar(s)
     End Function
 
-    Private Shared Sub Guardar(processo As Integer, propriedade As String, resposta As String)
-        DadosExtraService.SaveExtras(processo, ANO, New List(Of LinhaDadosExtra) From {New LinhaDadosExtra With {.Propriadade = propriedade, .Resposta = resposta}})
-    End Sub
-
     Private Shared Function Resposta(propriedade As String, Optional processo As Integer = 1001) As String
         Return DadosExtraService.GetExtras(processo, ANO, "1").Single(Function(l) l.Propriadade = propriedade).Resposta
     End Function
 
     <Fact>
     Public Sub Job12_ShowsEachQuestionByItsAnswerTypeWithTheStoredAnswer()
-        Guardar(1001, "Pequeno-almoço", "Não")
+        GuardarRespostas(1001, "Pequeno-almoço", "Não")
         Dim s = Ecra()
         Dim painel = s.pnlWrap.Controls.OfType(Of PainelColapsavel)().Single()
         Assert.Equal("Hábitos", painel.Titulo)
@@ -51,7 +47,7 @@ Public Class RespostasTests
 
     <Fact>
     Public Sub Job14_CancelRebuildsFromTheLoadedAnswers()
-        Guardar(1001, "Disciplina favorita", "Música")
+        GuardarRespostas(1001, "Disciplina favorita", "Música")
         Dim s = Ecra()
         Linhas(s)("Disciplina favorita").pnlWrap.Controls(0).Text = "Inglês"
         Clicar(s.Button2)
@@ -60,7 +56,7 @@ Public Class RespostasTests
 
     <Fact>
     Public Sub Job15_DeletesAllTheStudentsAnswersAfterYes()
-        Guardar(1001, "Disciplina favorita", "Música")
+        GuardarRespostas(1001, "Disciplina favorita", "Música")
         Dim s = Ecra()
         Clicar(s.btnEliminar)
         Responder(True)
@@ -70,7 +66,7 @@ Public Class RespostasTests
 
     <Fact>
     Public Sub Job16_PrintsTheWholeClassOrTheCurrentStudent()
-        Guardar(1002, "Disciplina favorita", "Geografia")
+        GuardarRespostas(1002, "Disciplina favorita", "Geografia")
         Dim s = Ecra()
         Clicar(s.btnImprimir)
         Responder(True)

@@ -1,22 +1,12 @@
-Imports Caracterizacao.Config
-Imports Caracterizacao.ObjectPersister
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>Jobs 20 to 24: the class profile, its reports and export.</summary>
 Public Class TurmaTests
     Inherits Ui
 
-    Private Shared Sub Responde(processo As Integer, ParamArray respostas As String())
-        Dim linhas As New List(Of LinhaDadosExtra)
-        For i = 0 To respostas.Length - 1 Step 2
-            linhas.Add(New LinhaDadosExtra With {.Propriadade = respostas(i), .Resposta = respostas(i + 1)})
-        Next
-        DadosExtraService.SaveExtras(processo, ANO, linhas)
-    End Sub
-
     Private Function Ecra() As MostrarCaraterizacaoTurma
-        Responde(1001, "Pequeno-almoço", "Sim", "Horas de descanso", "8", "Tempos livres", "[""Música"",""Leitura""]")
-        Responde(1002, "Pequeno-almoço", "Sim", "Horas de descanso", "9")
+        GuardarRespostas(1001, "Pequeno-almoço", "Sim", "Horas de descanso", "8", "Tempos livres", "[""Música"",""Leitura""]")
+        GuardarRespostas(1002, "Pequeno-almoço", "Sim", "Horas de descanso", "9")
         Dim j As New JMostraCaraterizacaoTurma()
         j.Populate(Alunos(), Turma(), App())
         j.Show()

@@ -146,3 +146,21 @@ Partial Public MustInherit Class Ui
             Invoke(inner, {New WF.DataGridViewCellEventArgs(col, row)})
     End Sub
 End Class
+
+Partial Public MustInherit Class Ui
+    ''' <summary>The configuration screen's row of that caption.</summary>
+    Protected Shared Function Linha(s As ListarLinhasConfiguracao, legenda As String) As Gizmox.WebGUI.Forms.ListViewItem
+        Return s.lvConfig.Items.First(Function(i) i.SubItems(1).Text = legenda)
+    End Function
+
+    ''' <summary>The stored question of the year's first questionnaire.</summary>
+    Protected Shared Function Guardada(propriedade As String) As Config.Pergunta
+        Return Questionarios()(0).Perguntas.FirstOrDefault(Function(p) p.Propriadade = propriedade)
+    End Function
+
+    ''' <summary>Stores a student's answers, given as property, answer, property, answer...</summary>
+    Protected Shared Sub GuardarRespostas(processo As Integer, ParamArray respostas As String())
+        ObjectPersister.DadosExtraService.SaveExtras(processo, ANO, Enumerable.Range(0, respostas.Length \ 2).
+            Select(Function(k) New Config.LinhaDadosExtra With {.Propriadade = respostas(2 * k), .Resposta = respostas(2 * k + 1)}).ToList())
+    End Sub
+End Class
