@@ -122,7 +122,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Property CustomTemplate As String = ""
         Public Property CustomStyle As String
         Public Property AllowDrag As Boolean
-        Public Property AutoSizeMode As AutoSizeMode
+        Public Shadows Property AutoSizeMode As AutoSizeMode
         Public Property ClientMode As Boolean
 
         Public ReadOnly Property Context As WebContext
