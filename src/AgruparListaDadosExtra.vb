@@ -50,12 +50,13 @@ Public Class AgruparListaDadosExtra
 
     Public Function GetLinhaDados() As Tuple(Of String, List(Of LinhaDadosExtra))
         Dim ldxList As New List(Of LinhaDadosExtra)
-        For Each ctr As Control In Controls
+        ' Populate brings each new row to the front, so Controls holds the rows in reverse.
+        For Each ctr As Control In Controls.Reverse()
             Dim c = TryCast(ctr, LinhaDadosExtraCtr)
             If c Is Nothing Then Continue For
             ldxList.Add(c.GetLinhaDados())
         Next
-        ' Replaces the stored list with only the rows on screen, in Controls order, so lines
+        ' Replaces the stored list with only the rows on screen, in the order they show, so lines
         ' skipped by Populate are dropped.
         lista = ldxList
         Return Tuple.Create(categoria, lista)

@@ -405,7 +405,8 @@ Public Class ListarAdicionarDadosExtra
 
     Private Sub EliminarRespostasAluno()
         Caracterizacao.ObjectPersister.DadosExtraService.DeleteExtras(processo, helper.AnoLetivo)
-        ' The panels are reloaded so the deleted answers disappear from the screen.
+        ' The panels and the lock button are reloaded so the deleted answers disappear from the screen.
+        UpdateBtnDisponibilizar()
         RefreshDados()
 
     End Sub

@@ -146,6 +146,7 @@ Namespace Gizmox.WebGUI.Forms
             End If
             MyBase.OnLayout(e)
             If _autoSize AndAlso PreferredWidth() > Width Then Width = PreferredWidth()
+            If _autoSize AndAlso PreferredHeight() > Height Then Height = PreferredHeight()
         End Sub
 
         Private _autoSize As Boolean
@@ -166,6 +167,11 @@ Namespace Gizmox.WebGUI.Forms
             Dim side = Controls.Where(Function(c) c.Dock = DockStyle.Left OrElse c.Dock = DockStyle.Right OrElse c.Dock = DockStyle.Fill).ToList()
             If side.Count = 0 Then Return Width
             Return side.Sum(Function(c) If(c.AutoSize OrElse c.Dock = DockStyle.Fill, c.PreferredWidth(), c.Width)) + Padding.Left + Padding.Right
+        End Function
+
+        ''' <summary>The height the content needs.</summary>
+        Protected Friend Overridable Function PreferredHeight() As Integer
+            Return Height
         End Function
 
         Public Sub DisposeChildren()
@@ -192,7 +198,9 @@ Namespace Gizmox.WebGUI.Forms
                 Return _owner.ChildHost.Controls.OfType(Of Control)().ToList()
             End Function
 
+            ''' <summary>A flow panel's child comes in undocked: the flow places it (see Dock).</summary>
             Public Sub Add(c As Control)
+                If TypeOf _owner.ChildHost Is WF.FlowLayoutPanel Then CType(c, WF.Control).Dock = WF.DockStyle.None
                 _owner.ChildHost.Controls.Add(c)
             End Sub
 
@@ -258,6 +266,10 @@ Namespace Gizmox.WebGUI.Forms
 
         Protected Friend Overrides Function PreferredWidth() As Integer
             Return Inner.PreferredSize.Width + Padding.Left + Padding.Right
+        End Function
+
+        Protected Friend Overrides Function PreferredHeight() As Integer
+            Return Inner.PreferredSize.Height + Padding.Top + Padding.Bottom
         End Function
 
         Protected Friend Overrides ReadOnly Property Surface As WF.Control

@@ -50,8 +50,17 @@ Namespace Gizmox.WebGUI.Forms
     Public Class TextBox
         Inherits WrappedControl(Of WF.TextBox)
 
-        ''' <summary>Kept as given: the browser runs it.</summary>
+        ''' <summary>As in the browser, a key outside its allowed characters is refused.</summary>
         Public Property Validator As TextBoxValidation
+
+        Public Sub New()
+            AddHandler Inner.KeyPress, Sub(s, e) If Refused(e.KeyChar) Then e.Handled = True
+        End Sub
+
+        Private Function Refused(key As Char) As Boolean
+            Return Validator IsNot Nothing AndAlso Validator.AllowedChars <> "" AndAlso Not Char.IsControl(key) AndAlso
+                Not System.Text.RegularExpressions.Regex.IsMatch(key, "[" & Validator.AllowedChars & "]")
+        End Function
 
         Public Property Lines As String()
             Get
@@ -155,21 +164,25 @@ Namespace Gizmox.WebGUI.Forms
         End Property
     End Class
 
-    ''' <summary>Radio buttons that share a container form one group, though each has its own twin.</summary>
+    ''' <summary>
+    ''' Radio buttons that share a container form one group, though each has its own twin. As in a
+    ''' browser, CheckedChanged comes to the ones left unchecked first and to the one chosen last,
+    ''' whatever the twin does on a click.
+    ''' </summary>
     Public Class RadioButton
         Inherits WrappedControl(Of WF.RadioButton)
 
         Public Event CheckedChanged As EventHandler
+        Private _checked As Boolean
 
         Public Sub New()
             Inner.AutoCheck = False
-            AddHandler Inner.CheckedChanged, Sub(s, e) RaiseEvent CheckedChanged(Me, e)
             AddHandler Inner.Click, Sub(s, e) If Enabled Then Checked = True
         End Sub
 
         Public Property Checked As Boolean
             Get
-                Return Inner.Checked
+                Return _checked
             End Get
             Set(value As Boolean)
                 If value AndAlso Parent IsNot Nothing Then
@@ -178,6 +191,9 @@ Namespace Gizmox.WebGUI.Forms
                     Next
                 End If
                 Inner.Checked = value
+                If value = _checked Then Return
+                _checked = value
+                RaiseEvent CheckedChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -325,7 +341,6 @@ Namespace Gizmox.WebGUI.Forms
         Inherits HostingControl(Of SeeThroughFlowPanel)
 
         Public Sub New()
-            AddHandler Inner.ControlAdded, Sub(s, e) e.Control.Dock = WF.DockStyle.None
             AddHandler Inner.Layout, AddressOf FillAcross
         End Sub
 

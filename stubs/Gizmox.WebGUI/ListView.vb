@@ -302,7 +302,7 @@ Namespace Gizmox.WebGUI.Forms
                 Sub(s, e)
                     Dim source = _dragSource
                     _dragSource = Nothing
-                    If source Is Nothing Then Return
+                    If source Is Nothing OrElse part.IsDisposed Then Return
                     Dim p = PointToClient(part.PointToScreen(e.Location))
                     Dim target = _rows.FirstOrDefault(Function(r) r.Value.Bounds.Contains(p)).Key
                     DropItemOn(source, target)

@@ -233,7 +233,7 @@ Namespace Gizmox.WebGUI.Forms
         Public Shared ReadOnly Property Hand As WF.Cursor = WF.Cursors.Hand
     End Class
 
-    ''' <summary>A client-side check of a text box: kept as given, as the browser would run it.</summary>
+    ''' <summary>A client-side check of a text box: its function is kept as given; the text box takes only AllowedChars.</summary>
     Public Class TextBoxValidation
         Public ReadOnly Property ValidationFunction As String
         Public ReadOnly Property ErrorMessage As String

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Caracterizacao.Config
 Imports G = Gizmox.WebGUI.Forms
 
@@ -13,8 +12,7 @@ Public Class ConfiguracaoRegrasTests
     End Function
 
     Private Shared Function Abrir(s As ListarLinhasConfiguracao, legenda As String) As ConfigCaraterizacao
-        s.lvConfig.SelectedItem = Linha(s, legenda)
-        Raise(s.lvConfig, "OnDoubleClick")
+        DuploClique(s, legenda)
         Return CType(CType(s.lvConfig.SelectedItem, G.ListViewPanelItem).Panel, ConfigCaraterizacao)
     End Function
 
@@ -122,9 +120,7 @@ Public Class ConfiguracaoRegrasTests
         Dim ed = Abrir(s, "Transporte para a escola")
         Dim original = ed.btnGravar.CustomTemplate
         Assert.DoesNotContain("AlertGravar", original)
-        Dim texto = CType(ed.txtLegenda, WF.Control).Controls.OfType(Of WF.TextBox)().First()
-        GetType(WF.Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).
-            Invoke(texto, {New WF.KeyPressEventArgs("a"c)})
+        Assert.True(Teclar(ed.txtLegenda, "a"c))
         Assert.EndsWith("AlertGravar", ed.btnGravar.CustomTemplate)
         Clicar(ed.btnGravar)
         Assert.Equal(original, ed.btnGravar.CustomTemplate)

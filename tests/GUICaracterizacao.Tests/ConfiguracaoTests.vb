@@ -37,7 +37,12 @@ Public Class ConfiguracaoTests
         ed.cbxCategoria.Text = "Hábitos"
         ed.txtLegenda.Text = "Irmãos"
         ed.txtPropriadade.Text = "Irmãos"
-        ed.rbtNumerico.Checked = True
+        Clicar(ed.rbtIntervalos)
+        Clicar(ed.rbtOpcoes)
+        Assert.True(ed.cbOpcoes.Visible)
+        Assert.False(ed.cbIntervalos.Visible)
+        Clicar(ed.rbtNumerico)
+        Assert.False(ed.cbOpcoes.Visible)
         Clicar(ed.btnGravar)
         Dim p = Guardada("Irmãos")
         Assert.Equal(TiposResposta.Numerico, p.TipoResposta)
@@ -48,8 +53,7 @@ Public Class ConfiguracaoTests
     <Fact>
     Public Sub Job03_EditsAQuestionOpenedByDoubleClick()
         Dim s = Ecra()
-        s.lvConfig.SelectedItem = Linha(s, "Transporte para a escola")
-        Raise(s.lvConfig, "OnDoubleClick")
+        DuploClique(s, "Transporte para a escola")
         Dim ed = Editor(s.lvConfig.SelectedItem)
         Assert.True(ed.Visible)
         ed.txtLegenda.Text = "Como vens para a escola"

@@ -37,6 +37,7 @@ Public Class RespostasRegrasTests
         Dim caixa = CType(numero.pnlWrap.Controls.Single(), G.TextBox)
         Assert.Equal("2,5", caixa.Text)
         Assert.Equal(Utils.PositiveDecimalVazio().ValidationFunction, caixa.Validator.ValidationFunction)
+        Assert.Equal({False, True, True, False, True}, "a5,.".Select(Function(k) Teclar(caixa, k)).Concat({Teclar(caixa, ChrW(8))}))
         caixa.Text = "3"
         Assert.Equal("3", numero.GetLinhaDados().Resposta)
         Assert.Null(CType(Controlo(TiposResposta.Intervalos, "").pnlWrap.Controls.Single(), G.TextBox).Validator)

@@ -45,23 +45,44 @@ Public Class RespostasTests
         Assert.True(s.btnReDisponibilizar.Visible)
     End Sub
 
+    ''' <summary>The captions in the order they show, each option drawn at its full height.</summary>
+    Private Shared Function Mostradas(s As ListarAdicionarDadosExtra) As IEnumerable(Of String)
+        Dim opcoes = Linhas(s).Values.SelectMany(Function(l) l.pnlWrap.Controls).Where(Function(c) TypeOf c Is G.RadioButton OrElse TypeOf c Is G.CheckBox)
+        Assert.All(opcoes, Sub(o) Assert.Equal(o.Height, CType(o, WF.Control).Controls(0).Height))
+        Return Linhas(s).Values.OrderBy(Function(l) l.Top).Select(Function(l) l.lblLegenda.Text).ToList()
+    End Function
+
     <Fact>
-    Public Sub Job14_CancelRebuildsFromTheLoadedAnswers()
+    Public Sub Job14_CancelRebuildsFromTheLoadedOrSavedAnswersInTheirOrder()
         GuardarRespostas(1001, "Disciplina favorita", "Música")
         Dim s = Ecra()
-        Linhas(s)("Disciplina favorita").pnlWrap.Controls(0).Text = "Inglês"
-        Clicar(s.Button2)
-        Assert.Equal("Música", Linhas(s)("Disciplina favorita").pnlWrap.Controls(0).Text)
+        Dim ordem = Mostradas(s)
+        Dim disciplina = Function() Linhas(s)("Disciplina favorita").pnlWrap.Controls(0)
+        For Each valor In {"Música", "Inglês", "Artes"}
+            disciplina().Text = valor
+            If valor <> "Música" Then Clicar(s.btnSave) : Aviso()
+            disciplina().Text = "Outra"
+            Clicar(s.Button2)
+            Assert.Equal(valor, disciplina().Text)
+            Assert.Equal(ordem, Mostradas(s))
+        Next
     End Sub
 
     <Fact>
     Public Sub Job15_DeletesAllTheStudentsAnswersAfterYes()
         GuardarRespostas(1001, "Disciplina favorita", "Música")
         Dim s = Ecra()
+        Clicar(s.btnSave)
+        Aviso()
         Clicar(s.btnEliminar)
         Responder(True)
         Assert.Equal("", Resposta("Disciplina favorita"))
         Assert.Equal("", Linhas(s)("Disciplina favorita").pnlWrap.Controls(0).Text)
+        Assert.False(s.btnReDisponibilizar.Visible)
+        Mostradas(s)
+        Clicar(s.btnSave)
+        Aviso()
+        Assert.True(s.btnReDisponibilizar.Visible)
     End Sub
 
     <Fact>

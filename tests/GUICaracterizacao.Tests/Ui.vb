@@ -54,9 +54,14 @@ Partial Public MustInherit Class Ui
 
     ''' <summary>A control by its name, under root.</summary>
     Protected Shared Function Achar(Of T As WF.Control)(root As WF.Control, name As String) As T
-        If root.Name = name AndAlso TypeOf root Is T Then Return CType(root, T)
+        Return Achar(Of T)(root, Function(c) c.Name = name)
+    End Function
+
+    ''' <summary>The first control of that type that fits, under root.</summary>
+    Protected Shared Function Achar(Of T As WF.Control)(root As WF.Control, fits As Func(Of T, Boolean)) As T
+        If TypeOf root Is T AndAlso fits(CType(root, T)) Then Return CType(root, T)
         For Each c As WF.Control In root.Controls
-            Dim r = Achar(Of T)(c, name)
+            Dim r = Achar(c, fits)
             If r IsNot Nothing Then Return r
         Next
         Return Nothing
@@ -73,9 +78,16 @@ Partial Public MustInherit Class Ui
         WF.Application.DoEvents()
     End Sub
 
-    Protected Shared Sub Raise(c As WF.Control, method As String)
-        GetType(WF.Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+    Protected Shared Sub Raise(c As WF.Control, method As String, Optional e As EventArgs = Nothing)
+        GetType(WF.Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {If(e, EventArgs.Empty)})
     End Sub
+
+    ''' <summary>A person's key press in the text box a Gizmox text box shows: whether it is taken.</summary>
+    Protected Shared Function Teclar(caixa As WF.Control, tecla As Char) As Boolean
+        Dim e As New WF.KeyPressEventArgs(tecla)
+        Raise(caixa.Controls.OfType(Of WF.TextBox)().First(), "OnKeyPress", e)
+        Return Not e.Handled
+    End Function
 
     ''' <summary>The newest open window of that type.</summary>
     Protected Shared Function Janela(Of T As WF.Form)() As T
@@ -118,11 +130,13 @@ Partial Public MustInherit Class Ui
 End Class
 
 Partial Public MustInherit Class Ui
-    ''' <summary>A person's click on the link the Gizmox link label shows.</summary>
+    ''' <summary>A person's click on the middle of the link the Gizmox link label shows.</summary>
     Protected Shared Sub Ligar(link As WF.Control)
         Dim inner = link.Controls.OfType(Of WF.LinkLabel)().First()
-        GetType(WF.LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).
-            Invoke(inner, {New WF.LinkLabelLinkClickedEventArgs(inner.Links(0))})
+        Dim e As New WF.MouseEventArgs(WF.MouseButtons.Left, 1, inner.Width \ 2, inner.Height \ 2, 0)
+        Raise(inner, "OnMouseDown", e)
+        Raise(inner, "OnMouseUp", e)
+        WF.Application.DoEvents()
     End Sub
 End Class
 
@@ -148,6 +162,16 @@ Partial Public MustInherit Class Ui
 End Class
 
 Partial Public MustInherit Class Ui
+    ''' <summary>A person's double-click on the row of that caption, in Mono's order: DoubleClick before MouseUp.</summary>
+    Protected Shared Sub DuploClique(s As ListarLinhasConfiguracao, legenda As String)
+        Dim celula = Achar(Of WF.Label)(s.lvConfig, Function(l) l.Text = legenda)
+        Dim e As New WF.MouseEventArgs(WF.MouseButtons.Left, 2, 5, 5, 0)
+        Raise(celula, "OnMouseDown", e)
+        Raise(celula, "OnDoubleClick")
+        Raise(celula, "OnMouseUp", e)
+        WF.Application.DoEvents()
+    End Sub
+
     ''' <summary>The configuration screen's row of that caption.</summary>
     Protected Shared Function Linha(s As ListarLinhasConfiguracao, legenda As String) As Gizmox.WebGUI.Forms.ListViewItem
         Return s.lvConfig.Items.First(Function(i) i.SubItems(1).Text = legenda)
