@@ -430,7 +430,7 @@ Namespace Gizmox.WebGUI.Forms
                 Return CType(MyBase.FormBorderStyle, FormBorderStyle)
             End Get
             Set(value As FormBorderStyle)
-                MyBase.FormBorderStyle = If(value = FormBorderStyle.None, WF.FormBorderStyle.FixedSingle, CType(value, WF.FormBorderStyle))
+                MyBase.FormBorderStyle = CType(value, WF.FormBorderStyle)
             End Set
         End Property
 
