@@ -180,6 +180,28 @@ Public Class ConfigCaraterizacao
 
   Private Sub btnGravar_Click(sender As System.Object, e As System.EventArgs) Handles btnGravar.Click
     Dim nomePropriadade = Me.txtPropriadade.Text
+    Dim intervals As New Dictionary(Of String, String)
+
+    For Each row As Gizmox.WebGUI.Forms.DataGridViewRow In DGIntervalos.Rows
+      Dim key1 = row.Cells(0).Value
+      Dim value = row.Cells(1).Value
+
+      If key1 Is Nothing OrElse value Is Nothing Then Continue For
+
+      If key1 = "" OrElse value = "" Then Continue For
+
+      ' Keys and values are trimmed, and a repeated start overwrites the earlier row, so two rows
+      ' starting at "1" keep only the later end.
+      intervals(key1.ToString().Trim) = value.ToString().Trim
+    Next
+
+    ' Starts and ends are parsed as Double in the current culture. A non-numeric cell stops the
+    ' save before anything is written to Valor.
+    If intervals.Keys.Concat(intervals.Values).Any(Function(x) Not IsNumber(x)) Then
+      MyMsg.W("Os intervalos devem ser valores numéricos.")
+      Return
+    End If
+
     If IamNew Then
       ' Every existing property name in this questionnaire is compared; a match stops the save
       ' before anything is written to Valor.
@@ -203,28 +225,7 @@ Public Class ConfigCaraterizacao
 
 
     'intervalos
-    Dim intervals As New Dictionary(Of String, String)
     Me.Valor.Legenda = txtLegenda.Text
-
-    For Each row As Gizmox.WebGUI.Forms.DataGridViewRow In DGIntervalos.Rows
-      Dim key1 = row.Cells(0).Value
-      Dim value = row.Cells(1).Value
-
-      If key1 Is Nothing OrElse value Is Nothing Then Continue For
-
-      If key1 = "" OrElse value = "" Then Continue For
-
-      ' Keys and values are trimmed, and a repeated start overwrites the earlier row, so two rows
-      ' starting at "1" keep only the later end.
-      intervals(key1.ToString().Trim) = value.ToString().Trim
-    Next
-
-    ' Starts and ends are parsed as Double in the current culture. A non-numeric cell stops the
-    ' save, but by then Valor already holds the new category, caption and answer type.
-    If intervals.Keys.Concat(intervals.Values).Any(Function(x) Not IsNumber(x)) Then
-      MyMsg.W("Os intervalos devem ser valores numéricos.")
-      Return
-    End If
     Me.Valor.Intervalo = intervals
 
     'opcoes
@@ -300,7 +301,7 @@ Public Class ConfigCaraterizacao
     Dim l As New Dictionary(Of String, String)
     'propriadade
     If Me.Valor.CreatedByUser Then
-      Me.Valor.Propriadade = txtLegenda.Text
+      Me.Valor.Propriadade = txtPropriadade.Text
     End If
 
     Me.Valor.Legenda = txtLegenda.Text
@@ -325,7 +326,7 @@ Public Class ConfigCaraterizacao
     Dim l As New List(Of String)
     'propriadade
     If Me.Valor.CreatedByUser Then
-      Me.Valor.Propriadade = txtLegenda.Text
+      Me.Valor.Propriadade = txtPropriadade.Text
     End If
 
     Me.Valor.Legenda = txtLegenda.Text
@@ -388,8 +389,8 @@ Public Class ConfigCaraterizacao
   Public Function GetTipoResposta() As Integer
 
 
-    ' A ticked multiple-choice box wins over any selected radio button, including Intervalos.
-    If cbMultiplasEscolhas.Checked Then
+    ' The multiple-choice box counts only with Opções chosen; elsewhere it is hidden.
+    If rbtOpcoes.Checked AndAlso cbMultiplasEscolhas.Checked Then
       Return CInt(TiposResposta.OpcoesMultiplasEscolhas)
     ElseIf rbtIntervalos.Checked Then
       Return CInt(TiposResposta.Intervalos)

@@ -181,6 +181,8 @@ Public Class JRecuperarQuestionarios
                     Else
                         novoNome = Utils.PropoeNovoNome("Novo questionário", _lNomesQuestionarios)
                     End If
+                    ' A name already taken this year, or by a row above, gets the next free suffix.
+                    novoNome = Utils.PropoeNovoNome(novoNome, _lNomesQuestionarios)
 
                     qRecuperado.Nome = novoNome
                     _lNomesQuestionarios.Add(novoNome)

@@ -185,11 +185,11 @@ Public Class ListarAdicionarDadosExtra
                         ' For multiple checks, an option is marked when its text appears anywhere
                         ' in the stored answer. For a radio group the answer must equal the option
                         ' exactly.
-                        If dado.Resposta.Contains(op) Then
+                        If dado?.Resposta.Contains(op) Then
                             res = "X"
                         End If
                     Else
-                        If dado.Resposta = op Then
+                        If dado?.Resposta = op Then
                             res = "X"
                         End If
                     End If
@@ -201,7 +201,7 @@ Public Class ListarAdicionarDadosExtra
                 Dim dado = ldx.FirstOrDefault(Function(x) x.Propriadade = pergunta.Propriadade)
                 ' For a free-text question, the answer text goes in the first option slot with an
                 ' empty mark.
-                lp.Add(New PerguntaRespostaHelper With {.Pergunta = dado.Resposta, .Resposta = ""})
+                lp.Add(New PerguntaRespostaHelper With {.Pergunta = dado?.Resposta, .Resposta = ""})
             End If
             Dim escondequadradoresposta = (pergunta.TipoResposta = TiposResposta.UmRadioButton OrElse pergunta.TipoResposta = TiposResposta.VariosChecks)
             f.Titulo = "Recolha Inicial de Dados"

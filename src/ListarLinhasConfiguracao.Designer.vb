@@ -151,7 +151,7 @@ Partial Class ListarLinhasConfiguracao
         Me.Panel1.Controls.Add(Me.cbxQuestionarios)
         Me.Panel1.Controls.Add(Me.linkManual)
         Me.Panel1.Controls.Add(Me.Button1)
-        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Bottom
+        Me.Panel1.Dock = Gizmox.WebGUI.Forms.DockStyle.Top
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(999, 81)

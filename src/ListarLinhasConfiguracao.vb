@@ -68,11 +68,11 @@ Public Class ListarLinhasConfiguracao
         Next
 
         ' Populated = False stops SelectedValueChanged from filling the grid while the data source
-        ' and first selection are set. First throws when there are no questionnaires.
+        ' and first selection are set. With no questionnaires nothing is selected.
         Populated = False
         dt.AcceptChanges()
         cbxQuestionarios.SetDataSource(dt, "Key", "Value")
-        cbxQuestionarios.SelectedValue = GetNomeQuestionarios.First.ID
+        cbxQuestionarios.SelectedValue = GetNomeQuestionarios.FirstOrDefault()?.ID
         Populated = True
         Questionario = Questionarios.FirstOrDefault(Function(x) x.ID = cbxQuestionarios.SelectedValue)
 
@@ -98,7 +98,7 @@ Public Class ListarLinhasConfiguracao
 
     Private Sub FillGrid(ByVal quest As Questionario)
 
-        Dim lst As List(Of Pergunta) = quest.Perguntas.
+        Dim lst As List(Of Pergunta) = If(quest?.Perguntas, New List(Of Pergunta)).
              OrderBy(Function(x) x.Categoria).ToList
 
         lvConfig.BeginUpdate()
@@ -129,6 +129,7 @@ Public Class ListarLinhasConfiguracao
         For Each itm As Gizmox.WebGUI.Forms.ListViewItem In lvConfig.Items
             itm.AllowDrag = True
             itm.AllowDrop = True
+            RemoveHandler itm.DragDrop, AddressOf Me.lvConfig_DragDrop
             AddHandler itm.DragDrop, AddressOf Me.lvConfig_DragDrop
             Dim perg = TryCast(itm.Tag, Pergunta)
             itm.DragTargets = targets(perg.Categoria).ToArray
@@ -401,9 +402,9 @@ Public Class ListarLinhasConfiguracao
         If cat IsNot Nothing Then
             Return cat.OrdemDaCategoria
         Else
-            ' Example: sections ordered 1, 2 and 3 give a new section 4. Max throws on a
-            ' questionnaire with no questions.
-            Return Questionario.Perguntas.Max(Function(x) x.OrdemDaCategoria) + 1
+            ' Example: sections ordered 1, 2 and 3 give a new section 4. A questionnaire with no
+            ' questions gives 1.
+            Return Questionario.Perguntas.Select(Function(x) x.OrdemDaCategoria).DefaultIfEmpty().Max() + 1
         End If
 
     End Function
@@ -413,7 +414,7 @@ Public Class ListarLinhasConfiguracao
         If cat IsNot Nothing Then
             Return cat.Ordem
         Else
-            Return Questionario.Perguntas.Max(Function(x) x.Ordem) + 1
+            Return Questionario.Perguntas.Select(Function(x) x.Ordem).DefaultIfEmpty().Max() + 1
         End If
 
     End Function
@@ -460,12 +461,13 @@ Public Class ListarLinhasConfiguracao
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Questionario Is Nothing Then Exit Sub
         AddItemToListView(New Pergunta With {.Categoria = "", .Propriadade = "", .Legenda = "", .PodeSerPreenchidoPeloUtilizador = True, .CreatedByUser = True, .Intervalo = New Dictionary(Of String, String), .Opcoes = New List(Of String), .Ativo = True, .TipoResposta = TiposResposta.Texto_Generico}, True, True)
     End Sub
 
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        PopulateForm(helper)
+        PopulateForm(helper, linkManual.Visible, _isInovar)
     End Sub
 
     Private Sub miSubirSeccao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miSubirSeccao.Click
@@ -610,7 +612,7 @@ Public Class ListarLinhasConfiguracao
         sConfig.Save(Questionarios)
 
         'carrega lista atualizada
-        PopulateForm(helper)
+        PopulateForm(helper, linkManual.Visible, _isInovar)
 
     End Sub
 
@@ -728,6 +730,7 @@ Public Class ListarLinhasConfiguracao
     Private Property Questionario As Questionario
 
     Private Sub btnEditarQuestionario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditarQuestionario.Click
+        If Questionario Is Nothing Then Exit Sub
 
 
         Dim jcriar As New JMudarNomeQuestionario
@@ -738,6 +741,7 @@ Public Class ListarLinhasConfiguracao
     End Sub
 
     Private Sub btnRemoverQuestionario_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoverQuestionario.Click
+        If Questionario Is Nothing Then Exit Sub
 
         ' IDsQuestionariosUsados maps a questionnaire ID to the classes that use it. A
         ' questionnaire in that map is not removed.
@@ -759,7 +763,7 @@ Public Class ListarLinhasConfiguracao
         sConfig.Save(Questionarios)
         FillCbxQuestionarios()
         Populated = False
-        cbxQuestionarios.SelectedValue = Questionario.ID
+        cbxQuestionarios.SelectedValue = Questionario?.ID
         Populated = True
 
         FillGrid(Questionario)

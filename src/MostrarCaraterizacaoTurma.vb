@@ -19,6 +19,7 @@ Public Class MostrarCaraterizacaoTurma
     Private _turma As TurmaHelper
     Private helper As AppHelper = New AppHelper()
     Dim _mostraManual As Boolean
+    Dim _alturaInicial As Integer
 
     Sub New()
         MyBase.New()
@@ -65,6 +66,8 @@ Public Class MostrarCaraterizacaoTurma
 
         ' Clears the old sections so repopulating does not stack duplicates.
         Me.pnlWrap.Controls.Clear()
+        If _alturaInicial = 0 Then _alturaInicial = Me.Height
+        Me.Height = _alturaInicial
 
         ' Panels are added in descending Ordem with Dock = Top. With WinForms-style docking the
         ' last control added takes the top edge, so the section with the lowest Ordem shows first.
@@ -98,7 +101,7 @@ Public Class MostrarCaraterizacaoTurma
 
 
     Private Sub btnRefresh_Click(sender As Object, e As EventArgs)
-        PopulateForm(processos, _turma, helper)
+        PopulateForm(processos, _turma, helper, _mostraManual)
     End Sub
 
 

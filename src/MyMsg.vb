@@ -111,7 +111,7 @@ Class MyMsg
     End Sub
 
     Friend Shared Sub YN(body As String, showCloseButton As Boolean, yes As System.Action)
-        YN(body, "AVISO", False, yes, Nothing, W_WIDTH, W_HEIGHT)
+        YN(body, "AVISO", showCloseButton, yes, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     Friend Shared Sub YN(body As String, subject As String, yes As System.Action)
@@ -187,7 +187,7 @@ Class MyMsg
     End Sub
 
     Friend Shared Sub YN(body As String, showCloseButton As Boolean, yes As System.Action(Of Object), yes_param As Object)
-        YN(body, "AVISO", False, yes, yes_param, Nothing, Nothing, W_WIDTH, W_HEIGHT)
+        YN(body, "AVISO", showCloseButton, yes, yes_param, Nothing, Nothing, W_WIDTH, W_HEIGHT)
     End Sub
 
     Friend Shared Sub YN(body As String, subject As String, yes As System.Action(Of Object), yes_param As Object)

@@ -31,6 +31,7 @@ Public Class WarningOnDirty
     End Sub
 
     Public Sub SetControlsToHandlerWhenDirty(ParamArray ctrl() As Gizmox.WebGUI.Forms.Control)
+        Disable()
         gWatchedCtrls = New List(Of Gizmox.WebGUI.Forms.Control)
         AddControlsToHandlerWhenDirty(ctrl)
 
@@ -107,9 +108,9 @@ Public Class WarningOnDirty
         ' called.
         If (gEnabled = False) Then Exit Sub
 
-        ' Appends to the current template, so btn becomes btn AlertGravar. A reset restores the
-        ' template captured in SetWarningControl rather than undoing only this step.
-        gCtrl.CustomTemplate = String.Join(" ", {gCtrl.CustomTemplate, gWStyle})
+        ' Appends to the template captured in SetWarningControl, so btn becomes btn AlertGravar
+        ' however many times this runs. A reset restores that template.
+        gCtrl.CustomTemplate = String.Join(" ", {gWOriginalStyle, gWStyle})
         InovarMais.Core.Web.Style.Styler.ForceApply(gCtrl)
 
         If _dirtyChangedExternalAction IsNot Nothing Then _dirtyChangedExternalAction.Invoke()

@@ -246,7 +246,8 @@ Namespace Gizmox.WebGUI.Forms
                 Return Inner.SelectedValue
             End Get
             Set(value As Object)
-                Inner.SelectedValue = value
+                ' Nothing leaves no entry selected, where Windows Forms throws.
+                If value Is Nothing Then Inner.SelectedIndex = -1 Else Inner.SelectedValue = value
             End Set
         End Property
 

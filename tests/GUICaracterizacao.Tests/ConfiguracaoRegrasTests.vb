@@ -59,6 +59,16 @@ Public Class ConfiguracaoRegrasTests
         Assert.Equal(10, Guardada("Pergunta de Família").Ordem)
         Assert.Equal(2, Guardada("Pergunta de Hábitos").OrdemDaCategoria)
         Assert.Equal(11, Guardada("Pergunta de Hábitos").Ordem)
+
+        Call New ConfigService(ANO).Save(New List(Of Questionario) From {New Questionario With {.ID = "2", .Nome = "Vazio", .Perguntas = New List(Of Pergunta)}})
+        Dim vazio = Ecra()
+        Clicar(vazio.Button1)
+        Dim primeira = CType(CType(vazio.lvConfig.Items(0), G.ListViewPanelItem).Panel, ConfigCaraterizacao)
+        primeira.cbxCategoria.Text = "Família"
+        primeira.txtLegenda.Text = "Irmãos"
+        primeira.txtPropriadade.Text = "Irmãos"
+        Clicar(primeira.btnGravar)
+        Assert.Equal({1, 1}, {Guardada("Irmãos").OrdemDaCategoria, Guardada("Irmãos").Ordem})
     End Sub
 
     <Fact>

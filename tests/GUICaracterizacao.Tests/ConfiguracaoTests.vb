@@ -24,6 +24,7 @@ Public Class ConfiguracaoTests
         Call New ConfigService(ANO).Save(lista)
         Dim s = Ecra()
         Assert.Equal(DefaultConfig.DefaultConfigIncial().Count, s.lvConfig.Items.Count)
+        Assert.True(s.Panel1.Bottom <= s.lvConfig.Top)
         s.cbxQuestionarios.SelectedValue = "2"
         Assert.Equal({"Única"}, s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
     End Sub
@@ -35,19 +36,29 @@ Public Class ConfiguracaoTests
         Dim ed = Editor(s.lvConfig.Items(0))
         Assert.True(ed.Visible)
         ed.cbxCategoria.Text = "Hábitos"
-        ed.txtLegenda.Text = "Irmãos"
+        ed.txtLegenda.Text = "Quantos irmãos tens"
         ed.txtPropriadade.Text = "Irmãos"
         Clicar(ed.rbtIntervalos)
         Clicar(ed.rbtOpcoes)
         Assert.True(ed.cbOpcoes.Visible)
         Assert.False(ed.cbIntervalos.Visible)
+        Clicar(ed.cbMultiplasEscolhas)
         Clicar(ed.rbtNumerico)
         Assert.False(ed.cbOpcoes.Visible)
         Clicar(ed.btnGravar)
         Dim p = Guardada("Irmãos")
         Assert.Equal(TiposResposta.Numerico, p.TipoResposta)
         Assert.Equal(Guardada("Pequeno-almoço").OrdemDaCategoria, p.OrdemDaCategoria)
-        Assert.Contains("Irmãos", s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
+        Assert.Contains("Quantos irmãos tens", s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
+
+        DuploClique(s, "Quantos irmãos tens")
+        ed = Editor(s.lvConfig.SelectedItem)
+        Clicar(ed.rbtOpcoes)
+        Clicar(ed.btnAddOpcao)
+        ClicarCelula(Achar(Of G.DataGridView)(ed, "DGVOpcoes"), 0, 0)
+        Clicar(ed.btnDelOpcao)
+        Clicar(ed.btnGravar)
+        Assert.Equal("Quantos irmãos tens", Guardada("Irmãos").Legenda)
     End Sub
 
     <Fact>
@@ -72,12 +83,16 @@ Public Class ConfiguracaoTests
 
     <Fact>
     Public Sub Job05_DeletesAQuestionAfterYes()
-        Dim s = Ecra()
+        Dim s As New ListarLinhasConfiguracao()
+        s.PopulateForm(App(), False, True)
+        Mostrar(s)
         Clicar(CType(Linha(s, "Transporte para a escola").SubItems(8), G.ListViewItem.ListViewSubControlItem).Control)
         Assert.NotNull(Guardada("Transporte para a escola"))
         Responder(True)
         Assert.Null(Guardada("Transporte para a escola"))
         Assert.DoesNotContain("Transporte para a escola", s.lvConfig.Items.Select(Function(i) i.SubItems(1).Text))
+        Assert.False(s.linkManual.Visible)
+        Assert.True(CType(Linha(s, "Pequeno-almoço").SubItems(8), G.ListViewItem.ListViewSubControlItem).Control.Visible)
     End Sub
 
     <Fact>
@@ -126,6 +141,14 @@ Public Class ConfiguracaoTests
         Clicar(s.btnRemoverQuestionario)
         Responder(True)
         Assert.Equal({"1"}, Questionarios().Select(Function(q) q.ID))
+
+        Clicar(s.btnRemoverQuestionario)
+        Responder(True)
+        Assert.Empty(Questionarios())
+        Assert.Empty(s.lvConfig.Items)
+        Clicar(s.Button1)
+        Clicar(s.btnRemoverQuestionario)
+        Assert.Empty(Ecra().lvConfig.Items)
     End Sub
 
     <Fact>

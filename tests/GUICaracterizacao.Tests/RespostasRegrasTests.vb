@@ -125,6 +125,8 @@ Public Class RespostasRegrasTests
         Assert.False(ed.rbtNumerico.Checked)
         Assert.Equal(CInt(TiposResposta.Numericas), ed.GetTipoResposta())
         ed.cbMultiplasEscolhas.Checked = True
+        Assert.Equal(CInt(TiposResposta.Numericas), ed.GetTipoResposta())
+        ed.rbtOpcoes.Checked = True
         Assert.Equal(CInt(TiposResposta.VariosChecks), ed.GetTipoResposta())
     End Sub
 
