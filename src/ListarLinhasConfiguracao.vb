@@ -153,10 +153,8 @@ Public Class ListarLinhasConfiguracao
         ucDet.Visible = expanded
         AddHandler ucDet.Save, AddressOf UpdateItemAndRefresh
         With ucDet
-            Dim Li As New Gizmox.WebGUI.Forms.ListViewItem
-
             ucDet.PopulateForm(c, GetPropriadades(Questionario), helper.AnoLetivo, isNew, Questionario.Nome)
-            Li = lvConfig.Items.Add(ucDet, c.Categoria)
+            Dim Li As Gizmox.WebGUI.Forms.ListViewItem = lvConfig.Items.Add(ucDet, c.Categoria)
 
             ' SubItems must be added in column order: 0 Secção, 1 Legenda, 2 Propriedade, 3 Total,
             ' 4 Média, 5 Intervalos, 6 Agregação, 7 Ativa, 8 delete button, 9 arrow icon.
@@ -327,14 +325,14 @@ Public Class ListarLinhasConfiguracao
 
                 ' Column 7 is Ativa and column 6 is Agregação. Total and Média are not refreshed
                 ' here.
-                Dim ColumnSubitem = TryCast(.SubItems(7), Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)
-                Dim chk1 As CheckBox = TryCast(ColumnSubitem.Control, Gizmox.WebGUI.Forms.CheckBox)
+                Dim subItemAtiva = TryCast(.SubItems(7), Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)
+                Dim chkAtiva As CheckBox = TryCast(subItemAtiva.Control, Gizmox.WebGUI.Forms.CheckBox)
 
-                chk1.Checked = pers.Ativo
+                chkAtiva.Checked = pers.Ativo
 
-                Dim ColumnSubitem3 = TryCast(.SubItems(6), Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)
-                Dim chk2 As CheckBox = TryCast(ColumnSubitem3.Control, Gizmox.WebGUI.Forms.CheckBox)
-                chk2.Checked = pers.ParaAgregacao
+                Dim subItemAgregacao = TryCast(.SubItems(6), Gizmox.WebGUI.Forms.ListViewItem.ListViewSubControlItem)
+                Dim chkAgregacao As CheckBox = TryCast(subItemAgregacao.Control, Gizmox.WebGUI.Forms.CheckBox)
+                chkAgregacao.Checked = pers.ParaAgregacao
 
                 .SubItems(9).Text = MyResources.GetIcon(MyResourcesIcons.arrowdown).ToString
 
@@ -398,9 +396,9 @@ Public Class ListarLinhasConfiguracao
     End Sub
 
     Private Function DaOrdemDaCategoria(ByVal categoria As String) As Integer
-        Dim cat = Questionario.Perguntas.FirstOrDefault(Function(x) x.Categoria = categoria)
-        If cat IsNot Nothing Then
-            Return cat.OrdemDaCategoria
+        Dim perg = Questionario.Perguntas.FirstOrDefault(Function(x) x.Categoria = categoria)
+        If perg IsNot Nothing Then
+            Return perg.OrdemDaCategoria
         Else
             ' Example: sections ordered 1, 2 and 3 give a new section 4. A questionnaire with no
             ' questions gives 1.
@@ -410,9 +408,9 @@ Public Class ListarLinhasConfiguracao
     End Function
 
     Private Function DaOrdemDoItem(ByVal categoria As String, ByVal item As String) As Integer
-        Dim cat = Questionario.Perguntas.FirstOrDefault(Function(x) x.Categoria = categoria AndAlso x.Propriadade = item)
-        If cat IsNot Nothing Then
-            Return cat.Ordem
+        Dim perg = Questionario.Perguntas.FirstOrDefault(Function(x) x.Categoria = categoria AndAlso x.Propriadade = item)
+        If perg IsNot Nothing Then
+            Return perg.Ordem
         Else
             Return Questionario.Perguntas.Select(Function(x) x.Ordem).DefaultIfEmpty().Max() + 1
         End If
@@ -428,8 +426,8 @@ Public Class ListarLinhasConfiguracao
 
 
         Dim chk As CheckBox = TryCast(sender, CheckBox)
-        Dim Lst As Gizmox.WebGUI.Forms.ListViewItem = TryCast(chk.Tag, Gizmox.WebGUI.Forms.ListViewItem)
-        Dim Pergunta As Pergunta = TryCast(Lst.Tag, Pergunta)
+        Dim Li As Gizmox.WebGUI.Forms.ListViewItem = TryCast(chk.Tag, Gizmox.WebGUI.Forms.ListViewItem)
+        Dim Pergunta As Pergunta = TryCast(Li.Tag, Pergunta)
 
         ' This is true while the row is still being built and its Tag is not yet set.
         If Pergunta Is Nothing Then Exit Sub
@@ -443,7 +441,7 @@ Public Class ListarLinhasConfiguracao
         ElseIf chk.Name = "cbxAgrega" Then
             Pergunta.ParaAgregacao = chk.Checked
         End If
-        Lst.Tag = Pergunta
+        Li.Tag = Pergunta
 
         Dim lstPerguntas As New List(Of Pergunta)
 
@@ -526,10 +524,10 @@ Public Class ListarLinhasConfiguracao
         ' takes it, leaving origem empty.
         If Math.Abs(origem - destino) = 1 AndAlso origem <> 0 AndAlso destino <> 0 Then
             If origem < maxInGrid OrElse destino < maxInGrid Then
-                Dim confirm As List(Of Pergunta) = Questionario.Perguntas.Where(Function(x) x.Categoria = categoria AndAlso x.Ordem = origem).ToList
-                Dim confirm2 As List(Of Pergunta) = Questionario.Perguntas.Where(Function(x) x.Categoria = categoria AndAlso x.Ordem = destino).ToList
-                confirm.ForEach(Sub(o) o.Ordem = destino)
-                confirm2.ForEach(Sub(o) o.Ordem = origem)
+                Dim naOrigem As List(Of Pergunta) = Questionario.Perguntas.Where(Function(x) x.Categoria = categoria AndAlso x.Ordem = origem).ToList
+                Dim noDestino As List(Of Pergunta) = Questionario.Perguntas.Where(Function(x) x.Categoria = categoria AndAlso x.Ordem = destino).ToList
+                naOrigem.ForEach(Sub(o) o.Ordem = destino)
+                noDestino.ForEach(Sub(o) o.Ordem = origem)
             End If
 
         End If
@@ -541,16 +539,15 @@ Public Class ListarLinhasConfiguracao
 
         Dim categoria = c.Categoria
 
-        ' ordemdestino holds the section's current order and ordem the slot above it. The top
-        ' section has order 1.
-        Dim ordemdestino = c.OrdemDaCategoria
-        Dim ordem = ordemdestino - 1
+        ' The top section has order 1.
+        Dim ordemAtual = c.OrdemDaCategoria
+        Dim ordemDestino = ordemAtual - 1
 
         ' The neighbouring section is moved down first. Done the other way round, both sections
         ' would share the value and the second step would move them together. Example: with A=1
         ' and B=2, moving B up sets A to 2, then B to 1.
-        Questionario.Perguntas.Where(Function(x) x.OrdemDaCategoria = ordem).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordemdestino)
-        Questionario.Perguntas.Where(Function(x) x.Categoria = categoria).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordem)
+        Questionario.Perguntas.Where(Function(x) x.OrdemDaCategoria = ordemDestino).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordemAtual)
+        Questionario.Perguntas.Where(Function(x) x.Categoria = categoria).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordemDestino)
 
 
         SaveAndRefreshListView()
@@ -567,13 +564,13 @@ Public Class ListarLinhasConfiguracao
 
         Dim categoria = c.Categoria
 
-        Dim ordemdestino = c.OrdemDaCategoria
-        Dim ordem = ordemdestino + 1
+        Dim ordemAtual = c.OrdemDaCategoria
+        Dim ordemDestino = ordemAtual + 1
 
         ' This is the same two-step swap with the section below, and the order of the two
         ' statements matters for the same reason.
-        Questionario.Perguntas.Where(Function(x) x.OrdemDaCategoria = ordem).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordemdestino)
-        Questionario.Perguntas.Where(Function(x) x.Categoria = categoria).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordem)
+        Questionario.Perguntas.Where(Function(x) x.OrdemDaCategoria = ordemDestino).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordemAtual)
+        Questionario.Perguntas.Where(Function(x) x.Categoria = categoria).ToList.ForEach(Sub(o) o.OrdemDaCategoria = ordemDestino)
 
         SaveAndRefreshListView()
     End Sub
@@ -596,8 +593,8 @@ Public Class ListarLinhasConfiguracao
     Private Sub ApagaLinha(ByVal sender As Object, ByVal e As System.EventArgs)
 
         Dim btn As Button = TryCast(sender, Button)
-        Dim Lst As Gizmox.WebGUI.Forms.ListViewItem = TryCast(btn.Tag, Gizmox.WebGUI.Forms.ListViewItem)
-        Dim Pergunta As Pergunta = TryCast(Lst.Tag, Pergunta)
+        Dim Li As Gizmox.WebGUI.Forms.ListViewItem = TryCast(btn.Tag, Gizmox.WebGUI.Forms.ListViewItem)
+        Dim Pergunta As Pergunta = TryCast(Li.Tag, Pergunta)
         MyMsg.YN("Deseja apagar o registo selecionado", AddressOf Confirma, Pergunta)
 
     End Sub
@@ -623,41 +620,38 @@ Public Class ListarLinhasConfiguracao
     End Sub
 
     Private Sub lvConfig_DragDrop(ByVal sender As Object, ByVal e As Gizmox.WebGUI.Forms.DragEventArgs) Handles lvConfig.DragDrop
-        ' ExplicitTarget is the row dropped on and Source is the dragged row. So sourceIndex holds
-        ' the drop row's index and targetIndex holds the dragged row's index.
-        Dim Explicit As Component = TryCast(e, DragDropEventArgs).ExplicitTarget
-        Dim Implicit As Component = TryCast(e, DragDropEventArgs).Source
-        Dim exTarget As ListViewItem = TryCast(Explicit, ListViewItem)
-        Dim imTarget As ListViewItem = TryCast(Implicit, ListViewItem)
+        ' ExplicitTarget is the row dropped on and Source is the dragged row.
+        Dim target As ListViewItem = TryCast(TryCast(e, DragDropEventArgs).ExplicitTarget, ListViewItem)
+        Dim source As ListViewItem = TryCast(TryCast(e, DragDropEventArgs).Source, ListViewItem)
 
-        Dim sourceIndex As Integer = exTarget.Index
-        Dim targetIndex As Integer = imTarget.Index
-        Dim targetCategory As Pergunta = TryCast(exTarget.Tag, Pergunta)
-        Dim sourceCategory As Pergunta = TryCast(imTarget.Tag, Pergunta)
+        Dim targetIndex As Integer = target.Index
+        Dim sourceIndex As Integer = source.Index
+        Dim targetPergunta As Pergunta = TryCast(target.Tag, Pergunta)
+        Dim sourcePergunta As Pergunta = TryCast(source.Tag, Pergunta)
         ' The dragged question takes the drop row's Ordem. Every question in the questionnaire
         ' with the same Propriadade gets it too, not only the one in this section.
-        Dim newIndex = targetCategory.Ordem
+        Dim newIndex = targetPergunta.Ordem
 
-        sourceCategory.Ordem = newIndex
-        Questionario.Perguntas.Where(Function(x) x.Propriadade = sourceCategory.Propriadade).ToList.ForEach(Sub(o) o.Ordem = newIndex)
+        sourcePergunta.Ordem = newIndex
+        Questionario.Perguntas.Where(Function(x) x.Propriadade = sourcePergunta.Propriadade).ToList.ForEach(Sub(o) o.Ordem = newIndex)
 
 
         Dim nextIndex = newIndex + 1
 
-        Dim sourceListName = sourceCategory.Categoria
-        lvConfig.MoveItem(targetIndex, sourceIndex)
+        Dim sourceCategoria = sourcePergunta.Categoria
+        lvConfig.MoveItem(sourceIndex, targetIndex)
         ' Rows after the new position are renumbered newIndex+1, newIndex+2 and so on, stopping at
         ' the first row of another section. Example: dropping on Ordem 5 gives the dragged row 5
         ' and the next rows 6 and 7.
-        For absoluteIndex = sourceIndex + 1 To lvConfig.Items.Count - 1
+        For absoluteIndex = targetIndex + 1 To lvConfig.Items.Count - 1
             Dim itm As Gizmox.WebGUI.Forms.ListViewItem = lvConfig.Items(absoluteIndex)
-            Dim cat = TryCast(itm.Tag, Pergunta)
-            If cat.Categoria <> sourceListName Then
+            Dim perg = TryCast(itm.Tag, Pergunta)
+            If perg.Categoria <> sourceCategoria Then
                 Exit For
             End If
 
-            cat.Ordem = nextIndex
-            Questionario.Perguntas.Where(Function(x) x.Propriadade = cat.Propriadade).ToList.ForEach(Sub(o) o.Ordem = nextIndex)
+            perg.Ordem = nextIndex
+            Questionario.Perguntas.Where(Function(x) x.Propriadade = perg.Propriadade).ToList.ForEach(Sub(o) o.Ordem = nextIndex)
 
             nextIndex = nextIndex + 1
         Next
@@ -702,7 +696,7 @@ Public Class ListarLinhasConfiguracao
 
     End Sub
 
-    Private Sub Addd(ByVal q As Questionario)
+    Private Sub ActualizaNome(ByVal q As Questionario)
 
         sConfig.Save(Questionarios)
 
@@ -733,10 +727,10 @@ Public Class ListarLinhasConfiguracao
         If Questionario Is Nothing Then Exit Sub
 
 
-        Dim jcriar As New JMudarNomeQuestionario
-        AddHandler jcriar.Updatee, AddressOf Addd
-        jcriar.PopulateForm(Questionario)
-        jcriar.ShowDialog()
+        Dim jmudar As New JMudarNomeQuestionario
+        AddHandler jmudar.Updatee, AddressOf ActualizaNome
+        jmudar.PopulateForm(Questionario)
+        jmudar.ShowDialog()
 
     End Sub
 
