@@ -8,7 +8,7 @@ Public Class ConfigCaraterizacao
 
 #Region "Declarations"
   Public Property Valor As CMP.Pergunta
-  Private s As CMP.ConfigService
+  Private sConfig As CMP.ConfigService
   Private populated = False
   'tips:
   'http://forums.gizmox.com/topic/2203-dropdownlist-with-key/page__fromsearch__1
@@ -77,7 +77,7 @@ Public Class ConfigCaraterizacao
     dirtyWarning.SetWarningsToEnableTo(False)
     dirtyWarning.SetOriginalWarningControlTemplate()
 
-    s = New CMP.ConfigService(anoLetivo)
+    sConfig = New CMP.ConfigService(anoLetivo)
 
     Me.questionario = questionario
 
@@ -87,21 +87,21 @@ Public Class ConfigCaraterizacao
     populated = False
     ' questionario must name an existing questionnaire; otherwise FirstOrDefault gives Nothing and
     ' reading Perguntas throws.
-    Dim pgta = s.GetConfig().FirstOrDefault(Function(x) x.Nome = questionario).Perguntas
+    Dim perguntas = sConfig.GetConfig().FirstOrDefault(Function(x) x.Nome = questionario).Perguntas
 
     ' The framing question's category is left out, so it never appears as a choice in the section
     ' list.
-    Dim object1 = (From x In pgta
+    Dim categorias = (From x In perguntas
                    Where x.Categoria <> CMP.DefaultConfig.GetPerguntaEnquadramento.Categoria
                    Select x.Categoria).Distinct()
 
     cbxCategoria.DataSource = Nothing
 
-    txtCategoria.Lines = object1.ToArray
+    txtCategoria.Lines = categorias.ToArray
 
 
-    For Each one In object1
-      Me.cbxCategoria.Items.Add(one)
+    For Each categoria In categorias
+      Me.cbxCategoria.Items.Add(categoria)
     Next
 
     If c.TipoResposta = TiposResposta.Intervalos Then
@@ -183,16 +183,16 @@ Public Class ConfigCaraterizacao
     Dim intervals As New Dictionary(Of String, String)
 
     For Each row As Gizmox.WebGUI.Forms.DataGridViewRow In DGIntervalos.Rows
-      Dim key1 = row.Cells(0).Value
+      Dim key = row.Cells(0).Value
       Dim value = row.Cells(1).Value
 
-      If key1 Is Nothing OrElse value Is Nothing Then Continue For
+      If key Is Nothing OrElse value Is Nothing Then Continue For
 
-      If key1 = "" OrElse value = "" Then Continue For
+      If key = "" OrElse value = "" Then Continue For
 
       ' Keys and values are trimmed, and a repeated start overwrites the earlier row, so two rows
       ' starting at "1" keep only the later end.
-      intervals(key1.ToString().Trim) = value.ToString().Trim
+      intervals(key.ToString().Trim) = value.ToString().Trim
     Next
 
     ' Starts and ends are parsed as Double in the current culture. A non-numeric cell stops the
@@ -205,10 +205,10 @@ Public Class ConfigCaraterizacao
     If IamNew Then
       ' Every existing property name in this questionnaire is compared; a match stops the save
       ' before anything is written to Valor.
-      Dim o As IEnumerable(Of String) = s.GetConfig().FirstOrDefault(Function(x) x.Nome = questionario).Perguntas. _
+      Dim propriadades As IEnumerable(Of String) = sConfig.GetConfig().FirstOrDefault(Function(x) x.Nome = questionario).Perguntas. _
                                                  Select(Function(x) x.Propriadade).Distinct()
 
-      If o.Contains(nomePropriadade) Then
+      If propriadades.Contains(nomePropriadade) Then
         MyMsg.W("Já existe uma propriadade com o mesmo nome.")
         Me.txtPropriadade.Focus()
         Return
@@ -240,9 +240,9 @@ Public Class ConfigCaraterizacao
 
     ' The section order is copied from the first existing question in the same section; a new
     ' section keeps the order Valor already has.
-    Dim oo As CMP.Pergunta = s.GetConfig().FirstOrDefault(Function(x) x.Nome = questionario).Perguntas.FirstOrDefault(Function(x) x.Categoria = Me.Valor.Categoria)
-    If oo Is Nothing = False Then
-      Me.Valor.OrdemDaCategoria = oo.OrdemDaCategoria
+    Dim daCategoria As CMP.Pergunta = sConfig.GetConfig().FirstOrDefault(Function(x) x.Nome = questionario).Perguntas.FirstOrDefault(Function(x) x.Categoria = Me.Valor.Categoria)
+    If daCategoria Is Nothing = False Then
+      Me.Valor.OrdemDaCategoria = daCategoria.OrdemDaCategoria
     End If
 
     ' Tag is passed as the event's ListViewItem, so it must hold one or be Nothing.
@@ -257,8 +257,8 @@ Public Class ConfigCaraterizacao
   End Sub
 
   Private Function IsNumber(value As String) As Boolean
-    Dim validInt As Double
-    Return Double.TryParse(value, validInt)
+    Dim number As Double
+    Return Double.TryParse(value, number)
   End Function
 
   Sub Reset()
@@ -298,7 +298,7 @@ Public Class ConfigCaraterizacao
   Private Sub DeleteIntervalos()
     Me.DGIntervalos.Rows.RemoveAt(DGIntervalos.CurrentRow.Index)
 
-    Dim l As New Dictionary(Of String, String)
+    Dim intervalos As New Dictionary(Of String, String)
     'propriadade
     If Me.Valor.CreatedByUser Then
       Me.Valor.Propriadade = txtPropriadade.Text
@@ -312,18 +312,18 @@ Public Class ConfigCaraterizacao
       If row.Cells(0).Value = "" OrElse row.Cells(1).Value = "" Then
 
       Else
-        l(row.Cells(0).Value) = row.Cells(1).Value
+        intervalos(row.Cells(0).Value) = row.Cells(1).Value
       End If
 
     Next
 
-    Me.Valor.Intervalo = l
+    Me.Valor.Intervalo = intervalos
   End Sub
 
 
   Private Sub DeleteOpcoes()
     Me.DGVOpcoes.Rows.RemoveAt(DGVOpcoes.CurrentRow.Index)
-    Dim l As New List(Of String)
+    Dim opcoes As New List(Of String)
     'propriadade
     If Me.Valor.CreatedByUser Then
       Me.Valor.Propriadade = txtPropriadade.Text
@@ -337,12 +337,12 @@ Public Class ConfigCaraterizacao
       If row.Cells(0).Value = "" Then
 
       Else
-        l.Add(row.Cells(0).Value)
+        opcoes.Add(row.Cells(0).Value)
       End If
 
     Next
 
-    Me.Valor.Opcoes = l
+    Me.Valor.Opcoes = opcoes
   End Sub
 
   Private Sub rbtIntervalos_CheckedChanged(sender As Object, e As EventArgs) Handles rbtIntervalos.CheckedChanged
@@ -391,18 +391,18 @@ Public Class ConfigCaraterizacao
 
     ' The multiple-choice box counts only with Opções chosen; elsewhere it is hidden.
     If rbtOpcoes.Checked AndAlso cbMultiplasEscolhas.Checked Then
-      Return CInt(TiposResposta.OpcoesMultiplasEscolhas)
+      Return TiposResposta.OpcoesMultiplasEscolhas
     ElseIf rbtIntervalos.Checked Then
-      Return CInt(TiposResposta.Intervalos)
+      Return TiposResposta.Intervalos
     ElseIf rbtOpcoes.Checked Then
 
-      Return CInt(TiposResposta.Opcoes)
+      Return TiposResposta.Opcoes
     ElseIf rbtNumerico.Checked Then
 
-      Return CInt(TiposResposta.Numerico)
+      Return TiposResposta.Numerico
     Else
 
-      Return CInt(TiposResposta.Valores)
+      Return TiposResposta.Valores
     End If
 
   End Function
