@@ -47,10 +47,6 @@ Public Class ListarAdicionarDadosExtra
             End If
             Dim ctr As New AgruparListaDadosExtra() With {.Width = pnlWrap.Width - 15}
             ctr.Populate(kvp.Value, kvp.Key)
-            Dim h As Integer = 49
-            For Each x As Gizmox.WebGUI.Forms.Control In ctr.Controls
-                h = h + x.Height
-            Next
             DecorateAndAddControl(ctr, kvp.Key, False)
         Next
     End Sub
@@ -90,7 +86,7 @@ Public Class ListarAdicionarDadosExtra
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnImprimir.Click
+    Private Sub btnImprimir_Click(sender As Object, e As EventArgs) Handles btnImprimir.Click
         ' Answering yes prints all students in one merged file. Otherwise only the current student
         ' is printed.
         MyMsg.YN("Deseja imprimir o formulário para todos os alunos ? ", AddressOf ImprimeTodos, AddressOf Imprime)
@@ -131,7 +127,7 @@ Public Class ListarAdicionarDadosExtra
         For Each pergunta As Config.Pergunta In perguntas.Where(Function(x) x.PodeSerPreenchidoPeloUtilizador AndAlso x.Ativo) _
                 .OrderBy(Function(x) x.Ordem).OrderBy(Function(x) x.OrdemDaCategoria)
 
-            Dim opcao1 = "Standard", opcao2 = "Standard", descricao As String = "Standard"
+            Dim nomeAluno = "Standard", descricao As String = "Standard"
             If pergunta.TipoResposta = TiposResposta.VariosChecks Then
                 descricao = "Podes marcar várias"
             ElseIf pergunta.TipoResposta = TiposResposta.UmRadioButton Then
@@ -155,10 +151,9 @@ Public Class ListarAdicionarDadosExtra
             ' When processo is 0 the student name stays "Standard". Otherwise it comes from
             ' alunos, or "" if the number is not there.
             If processo <> 0 Then
-                opcao1 = processo
-                opcao2 = alunos.Try(processo, "")
+                nomeAluno = alunos.Try(processo, "")
             End If
-            f.NomeAluno = opcao2
+            f.NomeAluno = nomeAluno
             f.NumProcesso = processo
             f.Imagem = im
 
@@ -203,19 +198,16 @@ Public Class ListarAdicionarDadosExtra
                 ' empty mark.
                 lp.Add(New PerguntaRespostaHelper With {.Pergunta = dado?.Resposta, .Resposta = ""})
             End If
-            Dim escondequadradoresposta = (pergunta.TipoResposta = TiposResposta.UmRadioButton OrElse pergunta.TipoResposta = TiposResposta.VariosChecks)
+            Dim temOpcoes = (pergunta.TipoResposta = TiposResposta.UmRadioButton OrElse pergunta.TipoResposta = TiposResposta.VariosChecks)
             f.Titulo = "Recolha Inicial de Dados"
-            f = Preencehe(f, lp)
-            ' escondequadradoresposta is True for option questions, so the answer box is hidden
-            ' only for free-text questions.
-            f.EsconderQuadradoResposta = Not escondequadradoresposta
+            f = Preenche(f, lp)
+            ' The answer box is hidden only for free-text questions.
+            f.EsconderQuadradoResposta = Not temOpcoes
 
             lista.Add(f)
         Next
-        report.DataSource = New List(Of RelatorioCaraterizacao.Formula)
         report.DataSource = lista
-        Dim pdf() As Byte = report.ToPDF
-        Return pdf
+        Return report.ToPDF
     End Function
 
 
@@ -231,8 +223,7 @@ Public Class ListarAdicionarDadosExtra
     ''' Only the first 18 entries are copied, so extra options never reach the report. Slots past
     ''' the list's length keep their previous values.
     ''' </summary>
-    Private Function Preencehe(o As RelatorioCaraterizacao.Formula, lista As List(Of PerguntaRespostaHelper)) As RelatorioCaraterizacao.Formula
-        Dim nr As Integer = 1
+    Private Function Preenche(o As RelatorioCaraterizacao.Formula, lista As List(Of PerguntaRespostaHelper)) As RelatorioCaraterizacao.Formula
         If lista.Count >= 1 Then
             o.Opcao1 = lista(0).Pergunta
         End If
@@ -411,7 +402,7 @@ Public Class ListarAdicionarDadosExtra
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles btnPerguntasSemResposta.Click
+    Private Sub btnPerguntasSemResposta_Click(sender As Object, e As EventArgs) Handles btnPerguntasSemResposta.Click
 
         Dim frm As New JConsultaPerguntaSemResposta
 
@@ -444,12 +435,11 @@ Public Class ListarAdicionarDadosExtra
     End Sub
 
     Private Sub UpdateBtnDisponibilizar()
-        Dim hasreponded As Boolean = Caracterizacao.ObjectPersister.DadosExtraService.QuestionarioRespondido(processo, helper.AnoLetivo)
+        Dim respondido As Boolean = Caracterizacao.ObjectPersister.DadosExtraService.QuestionarioRespondido(processo, helper.AnoLetivo)
         ' The button is visible only once the questionnaire has been answered.
-        If hasreponded Then
+        If respondido Then
             btnReDisponibilizar.Visible = True
-            Dim b As Boolean = Caracterizacao.ObjectPersister.DadosExtraService.GetIfAlunoCanSubmeterNovamente(processo, helper.AnoLetivo)
-            _disponibilizar = b
+            _disponibilizar = Caracterizacao.ObjectPersister.DadosExtraService.GetIfAlunoCanSubmeterNovamente(processo, helper.AnoLetivo)
             ToggleBtnDisponibilizar()
         Else
             btnReDisponibilizar.Visible = False

@@ -61,7 +61,6 @@ Public Class MostrarCaraterizacaoTurma
         If Me.pnlWrap Is Nothing Then
             Me.pnlWrap = New Panel()
         End If
-        Dim lin As List(Of DataViewLineHolder) = dadosTurma.GetLines
 
 
         ' Clears the old sections so repopulating does not stack duplicates.
@@ -128,7 +127,7 @@ Public Class MostrarCaraterizacaoTurma
 
         xls.CreatSingleShet("sh")
         Dim fs As Short = 64
-        Dim light As NPOI.SS.UserModel.HorizontalAlignment = NPOI.SS.UserModel.HorizontalAlignment.Center
+        Dim alinhamento As NPOI.SS.UserModel.HorizontalAlignment = NPOI.SS.UserModel.HorizontalAlignment.Center
 
         ' The enquadramento category and inactive questions are left out of the spreadsheet.
         ' Questions are grouped by category in OrdemDaCategoria order.
@@ -144,28 +143,28 @@ Public Class MostrarCaraterizacaoTurma
         Dim lin2 As List(Of ManageExcel.PretyXLS.Cell) = New List(Of ManageExcel.PretyXLS.Cell)
         Dim Perguntas As List(Of String) = New List(Of String)
 
-        lin1.Add(New PretyXLS.Cell("Alunos", 1, fs, light))
+        lin1.Add(New PretyXLS.Cell("Alunos", 1, fs, alinhamento))
         ' This is an empty cell under "Alunos" so row 2 starts at the same column as row 1.
-        lin2.Add(New PretyXLS.Cell("", 1, fs, light))
+        lin2.Add(New PretyXLS.Cell("", 1, fs, alinhamento))
 
         Dim dadosTurma As CaraterizacaoTurma = New CaraterizacaoTurma(SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.BOPT), SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Caracterizacao), SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.General), SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Diario), SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Relatorios), (From x In Me.processos Select x.Key).ToList, helper.AnoLetivo, helper.TipoDeEnsino, _turma.QuestionarioCaracterizacao, _turma.IDTurma)
 
-        For Each x2 In grupos
+        For Each grupo In grupos
 
             ' The category cell spans one column per question, so row 1 lines up over its
             ' questions in row 2.
-            lin1.Add(New PretyXLS.Cell(x2.Key, x2.Value.Count, fs, light))
+            lin1.Add(New PretyXLS.Cell(grupo.Key, grupo.Value.Count, fs, alinhamento))
 
-            For Each pergunta In x2.Value.OrderBy(Function(x) x.Ordem)
+            For Each pergunta In grupo.Value.OrderBy(Function(x) x.Ordem)
                 Dim str As String = pergunta.Legenda
                 ' When two questions in one category share a Legenda, the header uses Propriadade
                 ' so the columns can be told apart. For example, two "Idade" questions get their
                 ' property names instead.
-                If x2.Value.Where(Function(x) x.Legenda = str).Count > 1 Then
+                If grupo.Value.Where(Function(x) x.Legenda = str).Count > 1 Then
                     str = pergunta.Propriadade
                 End If
 
-                lin2.Add(New PretyXLS.Cell(str, 1, fs, light))
+                lin2.Add(New PretyXLS.Cell(str, 1, fs, alinhamento))
 
                 ' Perguntas fixes the column order of every student row and is filled in step with
                 ' lin2. Both must stay in the same loop or the answers will shift under the wrong
@@ -180,12 +179,11 @@ Public Class MostrarCaraterizacaoTurma
         ' given to GetCaraterizacaoAluno and the value is the text in the first column.
         For Each processo In Me.processos
             Dim L As List(Of ManageExcel.PretyXLS.Cell) = New List(Of ManageExcel.PretyXLS.Cell)
-            L.Add(New PretyXLS.Cell(processo.Value, 1, fs, light))
+            L.Add(New PretyXLS.Cell(processo.Value, 1, fs, alinhamento))
             Dim CaraterizacaoAluno As Dictionary(Of String, String) = dadosTurma.GetCaraterizacaoAluno(CStr(processo.Key))
 
-            For Each perguntaCHat In Perguntas
+            For Each Pergunta In Perguntas
 
-                Dim Pergunta As String = perguntaCHat
                 ' An answer missing for a student becomes "--".
                 Dim str As String = InovarMais.Core.Extensions.Collections.Dictionaries.Try(Of String, String)(CaraterizacaoAluno, Pergunta, "--")
 
@@ -202,7 +200,7 @@ Public Class MostrarCaraterizacaoTurma
 
                     ' Retention years are compared by property name and written in grouped form.
                     ' Every other list is written as CSV.
-                    If perguntaCHat = anosRetidos Then
+                    If Pergunta = anosRetidos Then
                         str = Caracterizacao.Helpers.Utils.GetStringAnosAgrupado(valor)
                     Else
                         str = valor.ToCsv.Trim()
@@ -213,7 +211,7 @@ Public Class MostrarCaraterizacaoTurma
                 ' and printed as "--".
                 If str = "[]" Then str = ""
 
-                L.Add(New PretyXLS.Cell(If(str = "", "--", str), 1, fs, light))
+                L.Add(New PretyXLS.Cell(If(str = "", "--", str), 1, fs, alinhamento))
 
 
             Next
@@ -261,26 +259,25 @@ Public Class MostrarCaraterizacaoTurma
             .OrderBy(Function(x) x.Ordem) _
             .OrderBy(Function(x) x.OrdemDaCategoria)
 
-        Dim par As String = "Standard"
-        Dim tipoPar = "Standard"
+        Dim descricao As String = "Standard"
 
         For Each ques In perguntas
 
             ' Reset for each question so the hint from the previous one does not carry over.
-            par = "Standard"
+            descricao = "Standard"
             If ques.TipoResposta = TiposResposta.Multipla_Escolha Then
-                par = "Podes marcar várias"
+                descricao = "Podes marcar várias"
             ElseIf ques.TipoResposta = TiposResposta.EscolhaUnica Then
-                par = "Marca apenas uma"
+                descricao = "Marca apenas uma"
             End If
 
-            Dim aux = New Relatorios.Alunos.RelatorioCaraterizacao.Formula() With {
+            Dim formula = New Relatorios.Alunos.RelatorioCaraterizacao.Formula() With {
                                                            .Pessoa = ques.Categoria,
                                                            .Propriedade = ques.Legenda,
                                                            .IdPergunta = ques.OrdemDaCategoria.ToString + "_" + ques.Ordem.ToString
                                                            }
 
-            With aux
+            With formula
                 Dim bmp As Bitmap
                 ' With no school image a white bitmap is used, so the report always has an image.
                 If helper.ImagemEcola Is Nothing Then
@@ -302,14 +299,14 @@ Public Class MostrarCaraterizacaoTurma
 
                 .Turma = _turma.Turma
                 .Ano = _turma.Ano
-                .Descricao = par
+                .Descricao = descricao
             End With
 
             Dim opcoes = New List(Of String)
 
 
             ' Only single-choice and multiple-choice questions carry options. Other questions go
-            ' with an empty list, so Preencehe leaves every Opcao field unset.
+            ' with an empty list, so Preenche leaves every Opcao field unset.
             If ques.TipoResposta = TiposResposta.EscolhaUnica OrElse ques.TipoResposta = TiposResposta.Multipla_Escolha Then
                 For Each opc As String In ques.Opcoes
                     opcoes.Add(opc)
@@ -317,14 +314,14 @@ Public Class MostrarCaraterizacaoTurma
             End If
 
 
-            With aux
+            With formula
                 .Titulo = "Recolha Inicial de Dados"
             End With
 
-            aux = Preencehe(aux, opcoes)
+            formula = Preenche(formula, opcoes)
 
 
-            formulas.Add(aux)
+            formulas.Add(formula)
         Next
 
         relatorio.DataSource = formulas
@@ -338,7 +335,6 @@ Public Class MostrarCaraterizacaoTurma
     ''' picks Word over PDF output.
     ''' </summary>
     Public Shared Function GetCT2(lProcessos As Dictionary(Of Integer, String), turma As TurmaHelper, helper As AppHelper, toWord As Boolean) As Byte()
-        Dim ReturnFile As Byte()
         Dim backoffice As String = SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.BOPT)
         Dim bdCaracterizacao As String = SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Caracterizacao)
         Dim bdInovarMais As String = SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.General)
@@ -346,18 +342,15 @@ Public Class MostrarCaraterizacaoTurma
         Dim bdRelatorios As String = SQL.GetConnectionString(InovarMais.Core.Shared.BdItem.Relatorios)
         Dim dadosTurma As CaraterizacaoTurma = New CaraterizacaoTurma(backoffice, bdCaracterizacao, bdInovarMais, [DO], bdRelatorios, (From x In lProcessos Select x.Key).ToList, helper.AnoLetivo, helper.TipoDeEnsino, turma.QuestionarioCaracterizacao, turma.IDTurma)
 
-        Dim lin As List(Of DataViewLineHolder) = dadosTurma.GetLines
 
 
         Dim RepJALMERA As Relatorios.Alunos.RelatorioCaraterizacaoTurmas.LayoutReport = New Relatorios.Alunos.RelatorioCaraterizacaoTurmas.LayoutReport()
         Dim ItensCategorias As List(Of Relatorios.Alunos.RelatorioCaraterizacaoTurmas.CaraterizacaoTurmas_DataSource) = New List(Of Relatorios.Alunos.RelatorioCaraterizacaoTurmas.CaraterizacaoTurmas_DataSource)
-        Dim Tamanho As Byte
-        Tamanho = 0
         With helper
-            Dim tmpImage As Byte() = .ImagemEcola
+            Dim logoCentro As Byte() = .ImagemEcola
             Dim logoRodape As Byte() = .ImagemRodape
-            If tmpImage IsNot DBNull.Value Then
-                RepJALMERA.ImagemCentro = tmpImage
+            If logoCentro IsNot DBNull.Value Then
+                RepJALMERA.ImagemCentro = logoCentro
             End If
             If logoRodape IsNot DBNull.Value Then
                 RepJALMERA.ImagemRodape = logoRodape
@@ -424,14 +417,14 @@ Public Class MostrarCaraterizacaoTurma
         End With
 
 
-        Dim contatos2 As Relatorios.Alunos.RelatorioCaraterizacaoTurmas.LayoutReport.TodosContatos
-        contatos2 = New Relatorios.Alunos.RelatorioCaraterizacaoTurmas.LayoutReport.TodosContatos()
+        Dim contatos As Relatorios.Alunos.RelatorioCaraterizacaoTurmas.LayoutReport.TodosContatos
+        contatos = New Relatorios.Alunos.RelatorioCaraterizacaoTurmas.LayoutReport.TodosContatos()
 
-        contatos2.telefone = helper.Telefone
-        contatos2.email = helper.Email
-        contatos2.fax = helper.Fax
+        contatos.telefone = helper.Telefone
+        contatos.email = helper.Email
+        contatos.fax = helper.Fax
 
-        RepJALMERA.Contatos.Add(contatos2)
+        RepJALMERA.Contatos.Add(contatos)
 
         RepJALMERA.Escola = turma.EscolaDaTurma
         RepJALMERA.AnoLetivo = helper.AnoLetivoTexto
@@ -443,16 +436,14 @@ Public Class MostrarCaraterizacaoTurma
 
         RepJALMERA.LayoutRepor(itens.AdicionarItemCaraterizacao(ItensCategorias, RepJALMERA.orientacaoFolha), RepJALMERA, False)
 
-        ReturnFile = RepJALMERA.LayoutRepor(itens.AdicionarItemCaraterizacao(ItensCategorias, False), RepJALMERA, toWord)
-        Return ReturnFile
+        Return RepJALMERA.LayoutRepor(itens.AdicionarItemCaraterizacao(ItensCategorias, False), RepJALMERA, toWord)
     End Function
 
     ''' <summary>
     ''' Copies the options in order into Opcao1 to Opcao18 and stops at the end of the list. An
     ''' empty list returns o unchanged, and options after the 18th are not copied.
     ''' </summary>
-    Private Function Preencehe(o As Relatorios.Alunos.RelatorioCaraterizacao.Formula, lista As List(Of String)) As Relatorios.Alunos.RelatorioCaraterizacao.Formula
-        Dim Tamanho As Integer = 1
+    Private Function Preenche(o As Relatorios.Alunos.RelatorioCaraterizacao.Formula, lista As List(Of String)) As Relatorios.Alunos.RelatorioCaraterizacao.Formula
         If lista.Count < 1 Then Return o
         o.Opcao1 = lista.Item(0)
         If lista.Count < 2 Then Return o
