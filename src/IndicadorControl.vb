@@ -33,7 +33,6 @@ Public Class IndicadorControl
     Private Sub SetTexto()
         Me.Label.Text = _texto
         Me.Label.Update()
-        Dim aa = Me.Label.Text
     End Sub
 
     Private Sub SetValor()

@@ -17,7 +17,7 @@ Public Class LinhaCaraterizacaoTurma
     Private Const DEFAULT_CONTROL_WITH As Integer = 40
     Private SomaLarguras As Integer = 0
     Public Property Camadas As Integer = 1
-    Public Property TaqmanhoLegenda As Integer
+    Public Property TamanhoLegenda As Integer
     Public Property OutrosItem As Integer
 
 
@@ -41,17 +41,17 @@ Public Class LinhaCaraterizacaoTurma
 
         Dim ctrl As New IndicadorControl
 
-        Dim auxTAMANHO_UMA_LINHA = DEFAULT_PANELWITH
+        Dim larguraUtil = DEFAULT_PANELWITH
 
-        Dim x = 0
+        Dim larguraLateral = 0
         ' Width reserved for the side boxes: 40 for one, 80 for two, none otherwise; two leave 850
         ' - 80 = 770.
-        If (numberOtherFields = 1) Then x = DEFAULT_CONTROL_WITH
-        If (numberOtherFields = 2) Then x = 80
+        If (numberOtherFields = 1) Then larguraLateral = DEFAULT_CONTROL_WITH
+        If (numberOtherFields = 2) Then larguraLateral = 80
 
 
-        auxTAMANHO_UMA_LINHA = auxTAMANHO_UMA_LINHA - x
-        Me.pnlMetodos.Width = x
+        larguraUtil = larguraUtil - larguraLateral
+        Me.pnlMetodos.Width = larguraLateral
 
 
         ctrl.Texto = texto
@@ -59,20 +59,17 @@ Public Class LinhaCaraterizacaoTurma
 
         ctrl.Update()
 
-        Dim auxa = ctrl.ClientSize.Width
-
-
         ' Estimated box width, at least 89, the designer width of IndicadorControl; 5 characters
         ' give 70, raised to 89.
-        Dim aux = texto.Length * 10 + 20
-        Dim auxSize = If(aux < 89, 89, aux)
+        Dim larguraEstimada = texto.Length * 10 + 20
+        Dim largura = If(larguraEstimada < 89, 89, larguraEstimada)
 
-        SomaLarguras += auxSize
+        SomaLarguras += largura
 
 
         ' Once the running width reaches the usable width, add one ALTURA line and restart the
         ' sum.
-        If (SomaLarguras + Me.OutrosItem >= auxTAMANHO_UMA_LINHA) Then
+        If (SomaLarguras + Me.OutrosItem >= larguraUtil) Then
             Me.pnlWrap.Height = pnlWrap.Height + LinhaCaraterizacaoTurma.ALTURA
             Me.Height = Me.Height + LinhaCaraterizacaoTurma.ALTURA
             SomaLarguras = 0

@@ -115,13 +115,13 @@ Public Class LinhaDadosExtraCtr
             Dim VetRes As New List(Of String)
 
             For Each ctr In pnlWrap.Controls
-                Dim rdObt = TryCast(ctr, CheckBox)
-                If rdObt Is Nothing Then
+                Dim cbObt = TryCast(ctr, CheckBox)
+                If cbObt Is Nothing Then
                     Continue For
                 End If
 
-                If rdObt.Checked Then
-                    VetRes.Add(rdObt.Text)
+                If cbObt.Checked Then
+                    VetRes.Add(cbObt.Text)
                 End If
             Next
 

@@ -28,10 +28,6 @@ Public Class ListarAdicionarDadosExtraConsulta
             If kvp.Value.Where(Function(x) x.Ativo).Count = 0 Then Continue For
             Dim novoAg As New AgruparListaDadosExtra With {.Width = pnlWrap.Width - 15}
             novoAg.Populate(kvp.Value, kvp.Key)
-            Dim t As Integer = 49
-            For Each obj As Control In novoAg.Controls
-                t += obj.Height
-            Next
             DecorateAndAddControl(novoAg, kvp.Key, False)
         Next
     End Sub

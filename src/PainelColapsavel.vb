@@ -68,9 +68,9 @@ Public Class PainelColapsavel
     End Function
 
     ''' <summary>
-    ''' Runs on a single click. The header, the label and the icon all toggle the panel.
+    ''' The header, the label and the icon all toggle the panel.
     ''' </summary>
-    Private Sub pnlCabecalho_DoubleClick(sender As Object, e As EventArgs) Handles pnlCabecalho.Click
+    Private Sub pnlCabecalho_Click(sender As Object, e As EventArgs) Handles pnlCabecalho.Click
         CollapseExpand()
     End Sub
 

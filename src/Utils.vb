@@ -152,7 +152,7 @@ Public Class Utils
             ' Turma(2). If every suffix up to 1000 is taken, the original name comes back
             ' unchanged.
             For I = 1 To 1000
-                Dim novoNome = nome & "(" & CInt(I) & ")"
+                Dim novoNome = nome & "(" & I & ")"
                 If Not nomesExistentes.Contains(novoNome) Then
                     res = novoNome
                     Exit For
