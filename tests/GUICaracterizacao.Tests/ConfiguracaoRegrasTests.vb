@@ -1,7 +1,7 @@
 Imports Caracterizacao.Config
 Imports G = Gizmox.WebGUI.Forms
 
-''' <summary>The rules the configuration jobs rest on.</summary>
+''' <summary>The rules the configuration screens rest on.</summary>
 Public Class ConfiguracaoRegrasTests
     Inherits Ui
 

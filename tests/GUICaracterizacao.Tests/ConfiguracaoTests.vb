@@ -2,7 +2,7 @@ Imports Caracterizacao.Config
 Imports Caracterizacao.Helpers
 Imports G = Gizmox.WebGUI.Forms
 
-''' <summary>Jobs 1 to 11: the configuration of the questionnaires.</summary>
+''' <summary>The configuration of the questionnaires.</summary>
 Public Class ConfiguracaoTests
     Inherits Ui
 
@@ -17,7 +17,7 @@ Public Class ConfiguracaoTests
     End Function
 
     <Fact>
-    Public Sub Job01_ShowsTheYearsQuestionnairesAndTheChosenOnesQuestions()
+    Public Sub ShowsTheYearsQuestionnairesAndTheChosenOnesQuestions()
         Dim lista = Questionarios()
         lista.Add(New Questionario With {.ID = "2", .Nome = "Outro", .Perguntas = New List(Of Pergunta) From {
             New Pergunta With {.Categoria = "S", .Legenda = "Única", .Propriadade = "Única", .PodeSerPreenchidoPeloUtilizador = True}}})
@@ -30,7 +30,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job02_AddsAQuestionThroughItsEditor()
+    Public Sub AddsAQuestionThroughItsEditor()
         Dim s = Ecra()
         Clicar(s.Button1)
         Dim ed = Editor(s.lvConfig.Items(0))
@@ -62,7 +62,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job03_EditsAQuestionOpenedByDoubleClick()
+    Public Sub EditsAQuestionOpenedByDoubleClick()
         Dim s = Ecra()
         DuploClique(s, "Transporte para a escola")
         Dim ed = Editor(s.lvConfig.SelectedItem)
@@ -74,7 +74,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job04_TickingTotalStoresItAtOnce()
+    Public Sub TickingTotalStoresItAtOnce()
         Dim s = Ecra()
         Dim total = CType(CType(Linha(s, "Disciplina favorita").SubItems(3), G.ListViewItem.ListViewSubControlItem).Control, G.CheckBox)
         total.Checked = True
@@ -82,7 +82,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job05_DeletesAQuestionAfterYes()
+    Public Sub DeletesAQuestionAfterYes()
         Dim s As New ListarLinhasConfiguracao()
         s.PopulateForm(App(), False, True)
         Mostrar(s)
@@ -96,7 +96,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job06_ReordersByMenuAndByDrag()
+    Public Sub ReordersByMenuAndByDrag()
         Dim s = Ecra()
         s.lvConfig.SelectedItem = Linha(s, "Disciplina favorita")
         s.miSubirLegenda.PerformClick()
@@ -109,7 +109,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job07_CreatesACopyUnderAProposedName()
+    Public Sub CreatesACopyUnderAProposedName()
         Dim s = Ecra()
         Clicar(s.btnAdicionarQuestionario)
         Dim j = Janela(Of JCriarQuestionario)()
@@ -122,7 +122,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job08_RenamesTheQuestionnaire()
+    Public Sub RenamesTheQuestionnaire()
         Dim s = Ecra()
         Clicar(s.btnEditarQuestionario)
         Dim j = Janela(Of JMudarNomeQuestionario)()
@@ -132,7 +132,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job09_RemovesTheQuestionnaireAfterYes()
+    Public Sub RemovesTheQuestionnaireAfterYes()
         Dim lista = Questionarios()
         lista.Add(New Questionario With {.ID = "2", .Nome = "Outro", .Perguntas = lista(0).Perguntas})
         Call New ConfigService(ANO).Save(lista)
@@ -152,7 +152,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job10_RecoversTickedQuestionnairesOfAnotherYear()
+    Public Sub RecoversTickedQuestionnairesOfAnotherYear()
         Dim antigos = New ConfigService(ANO - 1).GetConfig()
         antigos.Add(New Questionario With {.ID = "9", .Nome = "Antigo", .Perguntas = antigos(0).Perguntas})
         Call New ConfigService(ANO - 1).Save(antigos)
@@ -172,7 +172,7 @@ Public Class ConfiguracaoTests
     End Sub
 
     <Fact>
-    Public Sub Job11_SendsTheManual()
+    Public Sub SendsTheManual()
         Dim s = Ecra()
         Ligar(s.linkManual)
         Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Manuais", "caracterizacao.pdf")),

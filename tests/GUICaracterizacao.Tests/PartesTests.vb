@@ -1,9 +1,9 @@
-''' <summary>Jobs 25 to 27: the parts the screens share.</summary>
+''' <summary>The parts the screens share.</summary>
 Public Class PartesTests
     Inherits Ui
 
     <Fact>
-    Public Sub Job25_MyMsgRunsTheCallersActions()
+    Public Sub MyMsgRunsTheCallersActions()
         Dim fechou = False, respostas As New List(Of String)
         MyMsg.W("Atenção", Sub() fechou = True)
         Assert.Equal("Atenção", Aviso())
@@ -17,7 +17,7 @@ Public Class PartesTests
     End Sub
 
     <Fact>
-    Public Sub Job26_UtilsJoinsPdfsAndGivesPathsAndAWhiteBitmap()
+    Public Sub UtilsJoinsPdfsAndGivesPathsAndAWhiteBitmap()
         Dim s As New ListarAdicionarDadosExtra()
         Dim manual = IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Manuais", "caracterizacao.pdf"))
         Dim junto = Utils.JuntarVariosPDFsNumSo(s, New List(Of IO.Stream) From {New IO.MemoryStream(manual), New IO.MemoryStream(manual)})
@@ -31,7 +31,7 @@ Public Class PartesTests
     End Sub
 
     <Fact>
-    Public Sub Job27_TellsOfficialQuestions()
+    Public Sub TellsOfficialQuestions()
         Assert.True(PerguntasOficiaisHelper.IsPerguntaOficial("Escalão ASE"))
         Assert.False(PerguntasOficiaisHelper.IsPerguntaOficial("escalão ASE"))
     End Sub

@@ -4,7 +4,7 @@ Imports Caracterizacao.Helpers
 Imports Caracterizacao.ObjectPersister
 Imports G = Gizmox.WebGUI.Forms
 
-''' <summary>The rules the answer and class-profile jobs rest on, and the shared helpers.</summary>
+''' <summary>The rules the answer and class-profile screens rest on, and the shared helpers.</summary>
 Public Class RespostasRegrasTests
     Inherits Ui
 

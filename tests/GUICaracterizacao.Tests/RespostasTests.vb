@@ -2,7 +2,7 @@ Imports Caracterizacao.Config
 Imports Caracterizacao.ObjectPersister
 Imports G = Gizmox.WebGUI.Forms
 
-''' <summary>Jobs 12 to 19: the answers of one student, by the class director and by the student.</summary>
+''' <summary>The answers of one student, by the class director and by the student.</summary>
 Public Class RespostasTests
     Inherits Ui
 
@@ -17,7 +17,7 @@ Public Class RespostasTests
     End Function
 
     <Fact>
-    Public Sub Job12_ShowsEachQuestionByItsAnswerTypeWithTheStoredAnswer()
+    Public Sub ShowsEachQuestionByItsAnswerTypeWithTheStoredAnswer()
         GuardarRespostas(1001, "Pequeno-almoço", "Não")
         Dim s = Ecra()
         Dim painel = s.pnlWrap.Controls.OfType(Of PainelColapsavel)().Single()
@@ -29,7 +29,7 @@ Public Class RespostasTests
     End Sub
 
     <Fact>
-    Public Sub Job13_SavesTheAnswersAndMarksTheQuestionnaireSubmitted()
+    Public Sub SavesTheAnswersAndMarksTheQuestionnaireSubmitted()
         Dim s = Ecra()
         Assert.False(s.btnReDisponibilizar.Visible)
         Dim r = Linhas(s)
@@ -53,7 +53,7 @@ Public Class RespostasTests
     End Function
 
     <Fact>
-    Public Sub Job14_CancelRebuildsFromTheLoadedOrSavedAnswersInTheirOrder()
+    Public Sub CancelRebuildsFromTheLoadedOrSavedAnswersInTheirOrder()
         GuardarRespostas(1001, "Disciplina favorita", "Música")
         Dim s = Ecra()
         Dim ordem = Mostradas(s)
@@ -69,7 +69,7 @@ Public Class RespostasTests
     End Sub
 
     <Fact>
-    Public Sub Job15_DeletesAllTheStudentsAnswersAfterYes()
+    Public Sub DeletesAllTheStudentsAnswersAfterYes()
         GuardarRespostas(1001, "Disciplina favorita", "Música")
         Dim s = Ecra()
         Clicar(s.btnSave)
@@ -86,7 +86,7 @@ Public Class RespostasTests
     End Sub
 
     <Fact>
-    Public Sub Job16_PrintsTheWholeClassOrTheCurrentStudent()
+    Public Sub PrintsTheWholeClassOrTheCurrentStudent()
         GuardarRespostas(1002, "Disciplina favorita", "Geografia")
         Dim s = Ecra()
         Clicar(s.btnImprimir)
@@ -103,7 +103,7 @@ Public Class RespostasTests
     End Sub
 
     <Fact>
-    Public Sub Job17_ListsTheStudentsWithUnansweredQuestions()
+    Public Sub ListsTheStudentsWithUnansweredQuestions()
         Dim s = Ecra()
         Clicar(s.btnPerguntasSemResposta)
         Dim j = Janela(Of JConsultaPerguntaSemResposta)()
@@ -116,7 +116,7 @@ Public Class RespostasTests
     End Sub
 
     <Fact>
-    Public Sub Job18_MakesTheQuestionnaireAvailableAgainAfterYes()
+    Public Sub MakesTheQuestionnaireAvailableAgainAfterYes()
         DadosExtraService.SaveExtrasAndSetSubmetido(1001, ANO, New List(Of LinhaDadosExtra))
         Dim s = Ecra()
         Assert.Equal("Voltar a disponibilizar", s.btnReDisponibilizar.Text)
@@ -127,7 +127,7 @@ Public Class RespostasTests
     End Sub
 
     <Fact>
-    Public Sub Job19_TheStudentSavesOwnAnswers()
+    Public Sub TheStudentSavesOwnAnswers()
         Dim s As New ListarAdicionarDadosExtraConsulta()
         s.PopulateForm(1001, Turma(), App())
         Mostrar(s)

@@ -1,6 +1,6 @@
 Imports NPOI.HSSF.UserModel
 
-''' <summary>Jobs 20 to 24: the class profile, its reports and export.</summary>
+''' <summary>The class profile, its reports and export.</summary>
 Public Class TurmaTests
     Inherits Ui
 
@@ -15,7 +15,7 @@ Public Class TurmaTests
     End Function
 
     <Fact>
-    Public Sub Job20_ShowsPerQuestionHowManyStudentsGaveEachAnswer()
+    Public Sub ShowsPerQuestionHowManyStudentsGaveEachAnswer()
         Dim s = Ecra()
         Dim seccoes = s.pnlWrap.Controls.OfType(Of PainelColapsavel)().OrderBy(Function(p) p.Top).ToList()
         Assert.Equal({"Dados dos Alunos", "Hábitos"}, seccoes.Select(Function(p) p.Titulo))
@@ -32,7 +32,7 @@ Public Class TurmaTests
     End Sub
 
     <Fact>
-    Public Sub Job21_PrintsCT2AsWordOrPdf()
+    Public Sub PrintsCT2AsWordOrPdf()
         Dim s = Ecra()
         Clicar(s.Button1)
         Responder(True)
@@ -47,7 +47,7 @@ Public Class TurmaTests
     End Sub
 
     <Fact>
-    Public Sub Job22_ExportsEachStudentsAnswersToExcel()
+    Public Sub ExportsEachStudentsAnswersToExcel()
         Dim s = Ecra()
         Clicar(s.Button2)
         Using f = IO.File.OpenRead(Descarga("DadosPorAluno.xls"))
@@ -66,7 +66,7 @@ Public Class TurmaTests
     End Sub
 
     <Fact>
-    Public Sub Job23_PrintsTheBlankFormCT1()
+    Public Sub PrintsTheBlankFormCT1()
         Dim s = Ecra()
         Clicar(s.Button3)
         Dim pdf = TextoPdf(Descarga("CT1.pdf"))
@@ -76,7 +76,7 @@ Public Class TurmaTests
     End Sub
 
     <Fact>
-    Public Sub Job24_SendsTheManual()
+    Public Sub SendsTheManual()
         Dim s = Ecra()
         Ligar(s.linkManual)
         Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Manuais", "Caracterizacao_turma_DT.pdf")),
